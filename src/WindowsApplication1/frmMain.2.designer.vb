@@ -1,0 +1,70 @@
+Namespace WindowsApplication1
+    Partial Class frmMain
+        Inherits System.Windows.Forms.Form
+
+        Friend WithEvents OpenFileDialog1 As System.Windows.Forms.OpenFileDialog
+        Friend WithEvents SaveFileDialog1 As System.Windows.Forms.SaveFileDialog
+        Friend WithEvents OpenFileDialog2 As System.Windows.Forms.OpenFileDialog
+        Friend WithEvents grpOutput As System.Windows.Forms.GroupBox
+        Friend WithEvents lblOutput As System.Windows.Forms.Label
+        Friend WithEvents Out As System.Windows.Forms.TextBox
+        Friend WithEvents grpMerge As System.Windows.Forms.GroupBox
+        Friend WithEvents lblMergeVOBJ As System.Windows.Forms.Label
+        Friend WithEvents lblMerge As System.Windows.Forms.Label
+        Friend WithEvents In2 As System.Windows.Forms.TextBox
+        Friend WithEvents grpClone As System.Windows.Forms.GroupBox
+        Friend WithEvents lblDistZ As System.Windows.Forms.Label
+        Friend WithEvents lblCloneSizeZ As System.Windows.Forms.Label
+        Friend WithEvents lblDistY As System.Windows.Forms.Label
+        Friend WithEvents lblCloneSizeY As System.Windows.Forms.Label
+        Friend WithEvents lblDistX As System.Windows.Forms.Label
+        Friend WithEvents lblCloneSizeX As System.Windows.Forms.Label
+        Friend WithEvents lblClone As System.Windows.Forms.Label
+        Friend WithEvents CloneSizeZ As System.Windows.Forms.TextBox
+        Friend WithEvents CloneSizeY As System.Windows.Forms.TextBox
+        Friend WithEvents CloneSizeX As System.Windows.Forms.TextBox
+        Friend WithEvents DistZ As System.Windows.Forms.TextBox
+        Friend WithEvents DistY As System.Windows.Forms.TextBox
+        Friend WithEvents DistX As System.Windows.Forms.TextBox
+        Friend WithEvents lblCloneSize As System.Windows.Forms.Label
+        Friend WithEvents lblCloneDistance As System.Windows.Forms.Label
+        Friend WithEvents grpAdjust As System.Windows.Forms.GroupBox
+        Friend WithEvents RadioButton9 As System.Windows.Forms.RadioButton
+        Friend WithEvents RadioButton10 As System.Windows.Forms.RadioButton
+        Friend WithEvents lblCenterX As System.Windows.Forms.Label
+        Friend WithEvents lblFlipZ As System.Windows.Forms.Label
+        Friend WithEvents lblPositionZ As System.Windows.Forms.Label
+        Friend WithEvents lblRotateZ As System.Windows.Forms.Label
+        Friend WithEvents lblSizeZ As System.Windows.Forms.Label
+        Friend WithEvents lblSizeY As System.Windows.Forms.Label
+        Friend WithEvents lblRotateY As System.Windows.Forms.Label
+        Friend WithEvents lblPositionY As System.Windows.Forms.Label
+        Friend WithEvents lblFlipY As System.Windows.Forms.Label
+        Friend WithEvents lblSizeX As System.Windows.Forms.Label
+        Friend WithEvents lblFlipX As System.Windows.Forms.Label
+        Friend WithEvents lblRotateX As System.Windows.Forms.Label
+        Friend WithEvents lblPositionX As System.Windows.Forms.Label
+        Friend WithEvents lblCenterZ As System.Windows.Forms.Label
+        Friend WithEvents lblCenterY As System.Windows.Forms.Label
+        Friend WithEvents lblAdjust As System.Windows.Forms.Label
+        Friend WithEvents SizeZ As System.Windows.Forms.TextBox
+        Friend WithEvents SizeY As System.Windows.Forms.TextBox
+        Friend WithEvents SizeX As System.Windows.Forms.TextBox
+        Friend WithEvents RotateZ As System.Windows.Forms.TextBox
+        Friend WithEvents RotateY As System.Windows.Forms.TextBox
+        Friend WithEvents RotateX As System.Windows.Forms.TextBox
+        Friend WithEvents PosZ As System.Windows.Forms.TextBox
+        Friend WithEvents PosY As System.Windows.Forms.TextBox
+        Friend WithEvents PosX As System.Windows.Forms.TextBox
+        Friend WithEvents lblSize As System.Windows.Forms.Label
+        Friend WithEvents lblRotate As System.Windows.Forms.Label
+        Friend WithEvents lblPosition As System.Windows.Forms.Label
+        Friend WithEvents lblflip As System.Windows.Forms.Label
+        Friend WithEvents lblCenter As System.Windows.Forms.Label
+        Friend WithEvents grpInput As System.Windows.Forms.GroupBox
+        Friend WithEvents lblInput As System.Windows.Forms.Label
+        Friend WithEvents In1 As System.Windows.Forms.TextBox
+        Friend WithEvents grpHeader As System.Windows.Forms.GroupBox
+        Friend WithEvents lblVersionLabel As System.Windows.Forms.Label
+    End Class
+End Namespace
