@@ -9,7 +9,7 @@ Namespace VOBJTool
 ''' for the disabled state.
 ''' </summary>
 Public Class GButton
-    Inherits Button
+    Inherits System.Windows.Forms.Button
 
 #Region "Variables"
 

@@ -135,7 +135,7 @@ Namespace VOBJTool
                             ' modelbegin, because it is added to the last object, oConv.Count - 1.
                             If UBound(oTmp) = 2 Then
                                 'If the vertex has 3 dimensions >>
-                                oConv.Objects.Item(oConv.Count - 1).Vectors.Add(CDbl(oTmp(0)), CDbl(oTmp(1)), CDbl(oTmp(2)), comment)
+                                oConv.Objects(oConv.Count - 1).Vectors.Add(CDbl(oTmp(0)), CDbl(oTmp(1)), CDbl(oTmp(2)), comment)
 
                                 comment = ""
                             End If
@@ -192,7 +192,7 @@ Namespace VOBJTool
                                     End If
                                 Next
 
-                                oConv.Objects.Item(oConv.Count - 1).Polygons.Add(oStr, comment, oColorVal, oColor, oAlphaVal, oShadowVal, oTex)
+                                oConv.Objects(oConv.Count - 1).Polygons.Add(oStr, comment, oColorVal, oColor, oAlphaVal, oShadowVal, oTex)
                                 comment = ""
                             End If
                             ' This is cleared whether or not the face was added, so the next line

@@ -464,7 +464,7 @@ Public Module Structures
     ''' point at the same controls.
     ''' </summary>
     Public Structure FormElements
-        Dim Button As Button
+        Dim Button As System.Windows.Forms.Button
         Dim RadioButton As RadioButton
         Dim Label As Label
         Dim TextBox As TextBox

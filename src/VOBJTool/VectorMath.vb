@@ -307,7 +307,7 @@ Public Class VectorMath
     Private Function ReplicateCoords(ByVal Coords As CoordsList, ByVal Numpoints As Integer) As CoordsList
         Dim ret As New CoordsList
         For i As Integer = 0 To Numpoints - 1
-            ret.Add(Coords.Coords.Item(i).X, Coords.Coords.Item(i).Y, Coords.Coords.Item(i).Z)
+            ret.Add(Coords.Coords(i).X, Coords.Coords(i).Y, Coords.Coords(i).Z)
         Next
         Return ret
     End Function

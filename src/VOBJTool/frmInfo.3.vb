@@ -11,7 +11,7 @@ Partial Public Class frmInfo
     ''' right-click menu. Both Select Case blocks match on Btn.Name, so a renamed button falls
     ''' through and leaves every grid hidden.
     ''' </summary>
-    Public Sub ButtonSelected(ByVal Btn As Button)
+    Public Sub ButtonSelected(ByVal Btn As System.Windows.Forms.Button)
         btnColors.FlatStyle = FlatStyle.Standard 'clear others
         btnColors.BackgroundImage = btnColors.Image
         btnData.BackgroundImage = btnData.Image
