@@ -579,79 +579,488 @@ Public Class ClsVOBJ
 #End Region
 
 #Region "Clean-up"
+    ''' <summary>
+    ''' A Data Point with the X, Y and Z of an earlier one is removed; polygons and anims that use it
+    ''' are pointed at the earlier one. Returns the number removed.
+    ''' </summary>
     Public Function RemoveDuplicateDataPoints(ByVal bCompact As Boolean) As Integer
-        Return 0
+        Dim i, j, iCnt As Integer
+        For i = 1 To oPoints.Count - 1
+            If oPoints.Vectors(i).StatusFlag <> 0 Then
+                For j = 0 To i - 1
+                    If oPoints.Vectors(j).StatusFlag <> 0 And oPoints.Vectors(j).X = oPoints.Vectors(i).X And oPoints.Vectors(j).Y = oPoints.Vectors(i).Y And oPoints.Vectors(j).Z = oPoints.Vectors(i).Z Then
+                        oPoints.Vectors(i).StatusFlag = 0
+                        oPoints.Vectors(i).Repl = j
+                        RepointPoint(i, j)
+                        iCnt += 1
+                        Exit For
+                    End If
+                Next
+            End If
+        Next
+        If bCompact And iCnt > 0 Then CompactPoints()
+        Return iCnt
     End Function
 
+    'points every polygon and anim reference to point iOld at point iNew
+    Private Sub RepointPoint(ByVal iOld As Integer, ByVal iNew As Integer)
+        Dim i As Integer
+        For i = 0 To oPolys.Count - 1
+            With oPolys.Polygons(i)
+                If .P1 = iOld Then .P1 = iNew
+                If .P2 = iOld Then .P2 = iNew
+                If .P3 = iOld Then .P3 = iNew
+                If .P4 = iOld Then .P4 = iNew
+            End With
+        Next
+        For i = 0 To iAnimCount - 1
+            If aAnims(i).Point = iOld Then aAnims(i).Point = iNew
+        Next
+    End Sub
+
+    ''' <summary>
+    ''' Removes the Data Points that no polygon and no anim uses. Only for vector objects: the
+    ''' points of a 3D-ball object are the balls themselves.
+    ''' </summary>
     Public Function RemoveUnusedDataPoints(ByVal bCompact As Boolean) As Integer
-        Return 0
+        Dim i, iCnt As Integer
+        If FX <> "Vector" Or oPoints.Count = 0 Then Return 0
+        Dim bUsed(oPoints.Count - 1) As Boolean
+        For i = 0 To oPolys.Count - 1
+            With oPolys.Polygons(i)
+                If .StatusFlag <> 0 Then
+                    MarkUsed(bUsed, .P1) : MarkUsed(bUsed, .P2) : MarkUsed(bUsed, .P3) : MarkUsed(bUsed, .P4)
+                End If
+            End With
+        Next
+        For i = 0 To iAnimCount - 1
+            If aAnims(i).StatusFlag <> 0 Then MarkUsed(bUsed, aAnims(i).Point)
+        Next
+        For i = 0 To oPoints.Count - 1
+            If oPoints.Vectors(i).StatusFlag <> 0 And Not bUsed(i) Then
+                oPoints.Vectors(i).StatusFlag = 0
+                iCnt += 1
+            End If
+        Next
+        If bCompact And iCnt > 0 Then CompactPoints()
+        Return iCnt
     End Function
 
+    Private Sub MarkUsed(ByVal bUsed() As Boolean, ByVal P As Integer)
+        If P >= 0 And P <= UBound(bUsed) Then bUsed(P) = True
+    End Sub
+
+    ''' <summary>
+    ''' Removes polygons that refer to a negative point or one beyond the last point.
+    ''' </summary>
     Public Function RemovePolyNoData(ByVal bCompact As Boolean) As Integer
-        Return 0
+        Dim i, iCnt As Integer
+        For i = 0 To oPolys.Count - 1
+            With oPolys.Polygons(i)
+                If .StatusFlag <> 0 And (NoPoint(.P1) Or NoPoint(.P2) Or NoPoint(.P3) Or NoPoint(.P4)) Then
+                    .StatusFlag = 0
+                    iCnt += 1
+                End If
+            End With
+        Next
+        If bCompact And iCnt > 0 Then CompactPolygons()
+        Return iCnt
     End Function
 
+    Private Function NoPoint(ByVal P As Integer) As Boolean
+        Return P < 0 Or P >= oPoints.Count
+    End Function
+
+    ''' <summary>
+    ''' A triangle is a quad repeating one point on consecutive corners. Turns the corner order of
+    ''' each such polygon (keeping its winding) so that the repeat is P4 = P1. Returns the number
+    ''' turned.
+    ''' </summary>
     Public Function SWapDupesWrongPos() As Integer
-        Return 0
+        Dim i, iCnt As Integer
+        For i = 0 To oPolys.Count - 1
+            With oPolys.Polygons(i)
+                If .StatusFlag <> 0 And .P1 <> .P4 Then
+                    If .P1 = .P2 Then
+                        UpdatePolygonPoints(i, .P2, .P3, .P4, .P1) : iCnt += 1
+                    ElseIf .P2 = .P3 Then
+                        UpdatePolygonPoints(i, .P3, .P4, .P1, .P2) : iCnt += 1
+                    ElseIf .P3 = .P4 Then
+                        UpdatePolygonPoints(i, .P4, .P1, .P2, .P3) : iCnt += 1
+                    End If
+                End If
+            End With
+        Next
+        Return iCnt
     End Function
 
+    ''' <summary>
+    ''' A quad whose outline crosses itself (P1-P2 crossing P3-P4, or P2-P3 crossing P4-P1) gets
+    ''' the two corners of the crossing edges swapped. The test runs in the plane the polygon faces
+    ''' most. Returns the number of polygons changed.
+    ''' </summary>
     Public Function ResolveIntersectingPolygons() As Integer
-        Return 0
+        Dim i, k, iCnt As Integer
+        Dim a(3) As Structures.Vertex
+        Dim ax, ay As Integer
+        For i = 0 To oPolys.Count - 1
+            With oPolys.Polygons(i)
+                If .StatusFlag = 0 Or .P1 = .P2 Or .P1 = .P3 Or .P1 = .P4 Or .P2 = .P3 Or .P2 = .P4 Or .P3 = .P4 Then Continue For
+                If NoPoint(.P1) Or NoPoint(.P2) Or NoPoint(.P3) Or NoPoint(.P4) Then Continue For
+                a(0) = oPoints.Vectors(.P1) : a(1) = oPoints.Vectors(.P2) : a(2) = oPoints.Vectors(.P3) : a(3) = oPoints.Vectors(.P4)
+                'normal of the plane through P1, P2, P3 (P1, P3, P4 if those are on a line)
+                Dim nx, ny, nz As Double
+                For k = 1 To 2
+                    nx = (a(k).Y - a(0).Y) * (a(k + 1).Z - a(0).Z) - (a(k).Z - a(0).Z) * (a(k + 1).Y - a(0).Y)
+                    ny = (a(k).Z - a(0).Z) * (a(k + 1).X - a(0).X) - (a(k).X - a(0).X) * (a(k + 1).Z - a(0).Z)
+                    nz = (a(k).X - a(0).X) * (a(k + 1).Y - a(0).Y) - (a(k).Y - a(0).Y) * (a(k + 1).X - a(0).X)
+                    If nx <> 0 Or ny <> 0 Or nz <> 0 Then Exit For
+                Next
+                'drop the axis the normal points along most
+                If Math.Abs(nx) >= Math.Abs(ny) And Math.Abs(nx) >= Math.Abs(nz) Then
+                    ax = 1 : ay = 2
+                ElseIf Math.Abs(ny) >= Math.Abs(nz) Then
+                    ax = 0 : ay = 2
+                Else
+                    ax = 0 : ay = 1
+                End If
+                If EdgesCross(a(0), a(1), a(2), a(3), ax, ay) Then
+                    UpdatePolygonPoints(i, .P1, .P3, .P2, .P4) : iCnt += 1
+                ElseIf EdgesCross(a(1), a(2), a(3), a(0), ax, ay) Then
+                    UpdatePolygonPoints(i, .P1, .P2, .P4, .P3) : iCnt += 1
+                End If
+            End With
+        Next
+        Return iCnt
     End Function
 
+    Private Function Coord(ByVal V As Structures.Vertex, ByVal Axis As Integer) As Double
+        Select Case Axis
+            Case 0 : Return V.X
+            Case 1 : Return V.Y
+            Case Else : Return V.Z
+        End Select
+    End Function
+
+    'True when segment A-B properly crosses segment C-D in the plane of the two axes
+    Private Function EdgesCross(ByVal A As Structures.Vertex, ByVal B As Structures.Vertex, ByVal C As Structures.Vertex, ByVal D As Structures.Vertex, ByVal ax As Integer, ByVal ay As Integer) As Boolean
+        Dim d1, d2, d3, d4 As Double
+        d1 = Turn(A, B, C, ax, ay) : d2 = Turn(A, B, D, ax, ay)
+        d3 = Turn(C, D, A, ax, ay) : d4 = Turn(C, D, B, ax, ay)
+        Return ((d1 > 0 And d2 < 0) Or (d1 < 0 And d2 > 0)) And ((d3 > 0 And d4 < 0) Or (d3 < 0 And d4 > 0))
+    End Function
+
+    Private Function Turn(ByVal A As Structures.Vertex, ByVal B As Structures.Vertex, ByVal C As Structures.Vertex, ByVal ax As Integer, ByVal ay As Integer) As Double
+        Return (Coord(B, ax) - Coord(A, ax)) * (Coord(C, ay) - Coord(A, ay)) - (Coord(B, ay) - Coord(A, ay)) * (Coord(C, ax) - Coord(A, ax))
+    End Function
+
+    ''' <summary>
+    ''' Removes polygons with P1 = P3 and P2 &lt;&gt; P1, or P2 = P4 and P3 &lt;&gt; P2.
+    ''' </summary>
     Public Function RemoveInvalidPolygons(ByVal bCompact As Boolean) As Integer
-        Return 0
+        Dim i, iCnt As Integer
+        For i = 0 To oPolys.Count - 1
+            With oPolys.Polygons(i)
+                If .StatusFlag <> 0 And ((.P1 = .P3 And .P2 <> .P1) Or (.P2 = .P4 And .P3 <> .P2)) Then
+                    .StatusFlag = 0
+                    iCnt += 1
+                End If
+            End With
+        Next
+        If bCompact And iCnt > 0 Then CompactPolygons()
+        Return iCnt
     End Function
 
+    ''' <summary>
+    ''' Removes a polygon that uses the same set of points as an earlier one, whatever their order
+    ''' and however often a point is repeated.
+    ''' </summary>
     Public Function RemoveDupePolygons(ByVal bCompact As Boolean) As Integer
-        Return 0
+        Dim i, iCnt As Integer
+        Dim oSeen As New Dictionary(Of String, Integer)
+        Dim sKey As String
+        For i = 0 To oPolys.Count - 1
+            With oPolys.Polygons(i)
+                If .StatusFlag <> 0 Then
+                    Dim aP As New SortedSet(Of Integer)(New Integer() {.P1, .P2, .P3, .P4})
+                    sKey = String.Join(",", aP)
+                    If oSeen.ContainsKey(sKey) Then
+                        .StatusFlag = 0
+                        .Repl = oSeen(sKey)
+                        iCnt += 1
+                    Else
+                        oSeen.Add(sKey, i)
+                    End If
+                End If
+            End With
+        Next
+        If bCompact And iCnt > 0 Then CompactPolygons()
+        Return iCnt
     End Function
 
+    ''' <summary>
+    ''' Orders the colour definitions by ID (equal IDs keep their order). Returns the number of
+    ''' definitions that moved.
+    ''' </summary>
     Public Function SortColors() As Integer
-        Return 0
+        Dim i, j, iCnt As Integer
+        Dim oCol As Structures.OColor
+        Dim aOldIDs(iColorCount) As Integer
+        For i = 0 To iColorCount - 1
+            aOldIDs(i) = aColors(i).ID
+        Next
+        'insertion sort, so equal IDs keep their order
+        For i = 1 To iColorCount - 1
+            oCol = aColors(i)
+            j = i - 1
+            Do While j >= 0
+                If aColors(j).ID <= oCol.ID Then Exit Do
+                aColors(j + 1) = aColors(j)
+                j -= 1
+            Loop
+            aColors(j + 1) = oCol
+        Next
+        For i = 0 To iColorCount - 1
+            If aColors(i).ID <> aOldIDs(i) Then iCnt += 1
+        Next
+        Return iCnt
     End Function
 
+    ''' <summary>
+    ''' Removes a colour with the RGB values of an earlier one; its polygons take the earlier ID.
+    ''' </summary>
     Public Function RemoveDuplicateColors(ByVal bCompact As Boolean) As Integer
-        Return 0
+        Dim i, j, iCnt As Integer
+        For i = 1 To iColorCount - 1
+            If aColors(i).StatusFlag <> 0 Then
+                For j = 0 To i - 1
+                    If aColors(j).StatusFlag <> 0 And aColors(j).R = aColors(i).R And aColors(j).G = aColors(i).G And aColors(j).B = aColors(i).B Then
+                        aColors(i).StatusFlag = 0
+                        aColors(i).Repl = aColors(j).ID
+                        RecolorPolygons(aColors(i).ID, aColors(j).ID)
+                        iCnt += 1
+                        Exit For
+                    End If
+                Next
+            End If
+        Next
+        If bCompact And iCnt > 0 Then CompactColors()
+        Return iCnt
     End Function
 
+    Private Sub RecolorPolygons(ByVal iOldID As Integer, ByVal iNewID As Integer)
+        Dim i As Integer
+        For i = 0 To oPolys.Count - 1
+            If oPolys.Polygons(i).Color = iOldID Then oPolys.Polygons(i).Color = iNewID
+        Next
+    End Sub
+
+    ''' <summary>
+    ''' Removes the colours that no polygon uses.
+    ''' </summary>
     Public Function RemoveUnusedColors(ByVal bCompact As Boolean) As Integer
-        Return 0
+        Dim i, j, iCnt As Integer
+        Dim bUsed As Boolean
+        For i = 0 To iColorCount - 1
+            If aColors(i).StatusFlag <> 0 Then
+                bUsed = False
+                For j = 0 To oPolys.Count - 1
+                    If oPolys.Polygons(j).StatusFlag <> 0 And oPolys.Polygons(j).Color = aColors(i).ID Then bUsed = True : Exit For
+                Next
+                If Not bUsed Then
+                    aColors(i).StatusFlag = 0
+                    iCnt += 1
+                End If
+            End If
+        Next
+        If bCompact And iCnt > 0 Then CompactColors()
+        Return iCnt
     End Function
 
+    ''' <summary>
+    ''' Numbers the colours 1 to ColorCount in list order (after dropping removed ones when
+    ''' bCompact), and the polygons follow. Returns the number of colours whose ID changed.
+    ''' </summary>
     Public Function RenumberColors(ByVal bCompact As Boolean) As Integer
-        Return 0
+        Dim i, j, iCnt As Integer
+        If bCompact Then CompactColors()
+        Dim oMap As New Dictionary(Of Integer, Integer)
+        For i = 0 To iColorCount - 1
+            If aColors(i).StatusFlag <> 0 Then
+                j += 1
+                If Not oMap.ContainsKey(aColors(i).ID) Then oMap.Add(aColors(i).ID, j)
+                If aColors(i).ID <> j Then
+                    aColors(i).OldID = aColors(i).ID
+                    aColors(i).ID = j
+                    iCnt += 1
+                End If
+            End If
+        Next
+        If iCnt > 0 Then
+            For i = 0 To oPolys.Count - 1
+                If oMap.ContainsKey(oPolys.Polygons(i).Color) Then oPolys.Polygons(i).Color = oMap(oPolys.Polygons(i).Color)
+            Next
+        End If
+        Return iCnt
     End Function
 
+    ''' <summary>
+    ''' OSDM knows colour IDs up to 99. Each colour beyond 99 is removed and its polygons take the
+    ''' nearest colour (by RGB) among IDs 1 to 99. Returns the number of colours replaced.
+    ''' </summary>
     Public Function FixExcessiveColorDefinitions(ByVal bCompact As Boolean) As Integer
-        Return 0
+        Dim i, j, iCnt, iNear As Integer
+        Dim dDist, dNear As Double
+        For i = 0 To iColorCount - 1
+            If aColors(i).StatusFlag <> 0 And aColors(i).ID > 99 Then
+                iNear = -1
+                For j = 0 To iColorCount - 1
+                    If aColors(j).StatusFlag <> 0 And aColors(j).ID >= 1 And aColors(j).ID <= 99 Then
+                        dDist = (aColors(j).R - aColors(i).R) ^ 2 + (aColors(j).G - aColors(i).G) ^ 2 + (aColors(j).B - aColors(i).B) ^ 2
+                        If iNear = -1 Or dDist < dNear Then iNear = j : dNear = dDist
+                    End If
+                Next
+                If iNear <> -1 Then
+                    aColors(i).StatusFlag = 0
+                    aColors(i).Repl = aColors(iNear).ID
+                    RecolorPolygons(aColors(i).ID, aColors(iNear).ID)
+                    iCnt += 1
+                End If
+            End If
+        Next
+        If bCompact And iCnt > 0 Then CompactColors()
+        Return iCnt
     End Function
 
+    ''' <summary>
+    ''' Black (0,0,0) becomes dark gray (10,10,10).
+    ''' </summary>
     Public Function NoBlackColor() As Integer
-        Return 0
+        Dim i, iCnt As Integer
+        For i = 0 To iColorCount - 1
+            If aColors(i).StatusFlag <> 0 And aColors(i).R = 0 And aColors(i).G = 0 And aColors(i).B = 0 Then
+                aColors(i).R = 10 : aColors(i).G = 10 : aColors(i).B = 10
+                iCnt += 1
+            End If
+        Next
+        Return iCnt
     End Function
 
+    ''' <summary>
+    ''' Fully transparent polygons (Alpha = 0) get Alpha = 10.
+    ''' </summary>
     Public Function NoFullTransPoly() As Integer
-        Return 0
+        Dim i, iCnt As Integer
+        For i = 0 To oPolys.Count - 1
+            If oPolys.Polygons(i).StatusFlag <> 0 And oPolys.Polygons(i).Alpha = 0 Then
+                oPolys.Polygons(i).Alpha = 10
+                iCnt += 1
+            End If
+        Next
+        Return iCnt
     End Function
 
+    ''' <summary>
+    ''' Removes the anim records whose Data Point does not exist.
+    ''' </summary>
     Public Function RemoveAnimPointsNoData(ByVal bCompact As Boolean) As Integer
-        Return 0
+        Dim i, iCnt As Integer
+        For i = 0 To iAnimCount - 1
+            If aAnims(i).StatusFlag <> 0 And NoPoint(aAnims(i).Point) Then
+                aAnims(i).StatusFlag = 0
+                iCnt += 1
+            End If
+        Next
+        If bCompact And iCnt > 0 Then CompactAnims()
+        Return iCnt
     End Function
 
     Public Sub Compact()
+        CompactPolygons()
+        CompactAnims()
+        CompactColors()
+        CompactPoints()
     End Sub
 
+    ''' <summary>
+    ''' Drops the removed points and renumbers the point references of polygons and anims; a
+    ''' reference to a removed duplicate goes to the point that replaced it.
+    ''' </summary>
     Public Sub CompactPoints()
+        Dim i, j As Integer
+        Dim aMap(oPoints.Count) As Integer
+        For i = 0 To oPoints.Count - 1
+            If oPoints.Vectors(i).StatusFlag <> 0 Then
+                aMap(i) = j
+                oPoints.Vectors(i).OldID = i
+                oPoints.Vectors(j) = oPoints.Vectors(i)
+                j += 1
+            Else
+                aMap(i) = -1
+            End If
+        Next
+        If j = oPoints.Count Then Exit Sub
+        For i = 0 To oPoints.Count - 1
+            If aMap(i) = -1 And oPoints.Vectors(i).Repl >= 0 Then aMap(i) = aMap(oPoints.Vectors(i).Repl)
+        Next
+        oPoints.Count = j
+        ReDim Preserve oPoints.Vectors(j)
+        oPoints.Vectors(j) = New Structures.Vertex
+        For i = 0 To oPolys.Count - 1
+            With oPolys.Polygons(i)
+                .P1 = MapPoint(aMap, .P1) : .P2 = MapPoint(aMap, .P2) : .P3 = MapPoint(aMap, .P3) : .P4 = MapPoint(aMap, .P4)
+            End With
+        Next
+        For i = 0 To iAnimCount - 1
+            aAnims(i).Point = MapPoint(aMap, aAnims(i).Point)
+        Next
     End Sub
+
+    'a reference outside the old point list stays as it is
+    Private Function MapPoint(ByVal aMap() As Integer, ByVal P As Integer) As Integer
+        If P < 0 Or P >= UBound(aMap) Then Return P
+        Return aMap(P)
+    End Function
 
     Public Sub CompactPolygons()
+        Dim i, j As Integer
+        For i = 0 To oPolys.Count - 1
+            If oPolys.Polygons(i).StatusFlag <> 0 Then
+                oPolys.Polygons(i).OldID = i
+                oPolys.Polygons(j) = oPolys.Polygons(i)
+                j += 1
+            End If
+        Next
+        oPolys.Count = j
+        ReDim Preserve oPolys.Polygons(j)
+        oPolys.Polygons(j) = New Structures.Polygon
     End Sub
 
+    ''' <summary>
+    ''' Polygons refer to colours by ID, so nothing needs renumbering.
+    ''' </summary>
     Public Sub CompactColors()
+        Dim i, j As Integer
+        For i = 0 To iColorCount - 1
+            If aColors(i).StatusFlag <> 0 Then
+                aColors(j) = aColors(i)
+                j += 1
+            End If
+        Next
+        iColorCount = j
+        ReDim Preserve aColors(j)
     End Sub
 
     Public Sub CompactAnims()
+        Dim i, j As Integer
+        For i = 0 To iAnimCount - 1
+            If aAnims(i).StatusFlag <> 0 Then
+                aAnims(j) = aAnims(i)
+                j += 1
+            End If
+        Next
+        iAnimCount = j
+        ReDim Preserve aAnims(j)
     End Sub
 #End Region
 

@@ -44,7 +44,7 @@ Public Class clsVOBJMerge
                 ' Ball, Size and Alpha are copied only for non-Vector objects; Vector points get
                 ' zeros.
                 If oV2.FX <> "Vector" Then
-                    oV1.aDDVPoint(oV2.PointIndex(intCount).X, oV2.PointIndex(intCount).Y, oV2.PointIndex(intCount).Z, oV2.PointIndex(intCount).Comment, oV2.PointIndex(intCount).Ball, oV2.PointIndex(intCount).Size, oV2.PointIndex(intCount).Alpha)
+                    oV1.aDDVPoint(oV2.PointIndex(intCount).X, oV2.PointIndex(intCount).Y, oV2.PointIndex(intCount).Z, oV2.PointIndex(intCount).Comment, oV2.PointIndex(intCount).BallID, oV2.PointIndex(intCount).Size, oV2.PointIndex(intCount).Alpha)
                 Else
                     oV1.aDDVPoint(oV2.PointIndex(intCount).X, oV2.PointIndex(intCount).Y, oV2.PointIndex(intCount).Z, oV2.PointIndex(intCount).Comment, 0, 0, 0)
                 End If
@@ -175,7 +175,7 @@ Public Class clsVOBJMerge
         idx = ov2.PointCount
         For intCount = 0 To idx - 1
             If ov2.FX <> "Vector" Then
-                ov1.aDDVPoint(ov2.PointIndex(intCount).X, ov2.PointIndex(intCount).Y, ov2.PointIndex(intCount).Z, ov2.PointIndex(intCount).Comment, ov2.PointIndex(intCount).Ball, ov2.PointIndex(intCount).Size, ov2.PointIndex(intCount).Alpha)
+                ov1.aDDVPoint(ov2.PointIndex(intCount).X, ov2.PointIndex(intCount).Y, ov2.PointIndex(intCount).Z, ov2.PointIndex(intCount).Comment, ov2.PointIndex(intCount).BallID, ov2.PointIndex(intCount).Size, ov2.PointIndex(intCount).Alpha)
             Else
                 ov1.aDDVPoint(ov2.PointIndex(intCount).X, ov2.PointIndex(intCount).Y, ov2.PointIndex(intCount).Z, ov2.PointIndex(intCount).Comment, 0, 0, 0)
             End If
