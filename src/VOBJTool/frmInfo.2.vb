@@ -16,8 +16,8 @@ Partial Public Class frmInfo
         newo = newo & "FX=" & oVOBJin.FX & vbCrLf
         newo = newo & "Name=" & objName.Text & vbCrLf
         ' Option Compare Text and vbTextCompare make this match case-insensitive. Colors and
-        ' Surfaces are written only for "3DBall".
-        If StrComp(oVOBJin.FX, "3DBall", vbTextCompare) = 0 And GridColor.RowsCount > 1 Then
+        ' Surfaces are written for every FX but "3DBall".
+        If StrComp(oVOBJin.FX, "3DBall", vbTextCompare) <> 0 And GridColor.RowsCount > 1 Then
             ' Row 0 is the header, so counts are RowsCount - 1. For example, a grid with 4 rows
             ' writes "Points=3" and three Data lines.
             newo = newo & "Colors=" & GridColor.RowsCount - 1 & vbCrLf
@@ -25,11 +25,11 @@ Partial Public Class frmInfo
         If GridData.RowsCount > 1 Then
             newo = newo & "Points=" & GridData.RowsCount - 1 & vbCrLf
         End If
-        If StrComp(oVOBJin.FX, "3DBall", vbTextCompare) = 0 And GridPoly.RowsCount > 1 Then
+        If StrComp(oVOBJin.FX, "3DBall", vbTextCompare) <> 0 And GridPoly.RowsCount > 1 Then
             newo = newo & "Surfaces=" & GridPoly.RowsCount - 1 & vbCrLf
         End If
         'Colors
-        If StrComp(oVOBJin.FX, "3DBall", vbTextCompare) = 0 And GridColor.RowsCount > 1 Then
+        If StrComp(oVOBJin.FX, "3DBall", vbTextCompare) <> 0 And GridColor.RowsCount > 1 Then
             ' Color and Anim rows start at column 1. Data and Poly rows start at column 2, so
             ' their column 1 is never written.
             For indx = 1 To GridColor.RowsCount - 1
@@ -50,9 +50,9 @@ Partial Public Class frmInfo
         End If
 
         'Surfaces
-        If StrComp(oVOBJin.FX, "3DBall", vbTextCompare) = 0 And GridPoly.RowsCount > 1 Then
+        If StrComp(oVOBJin.FX, "3DBall", vbTextCompare) <> 0 And GridPoly.RowsCount > 1 Then
             For indx = 1 To GridPoly.RowsCount - 1
-                newo = newo & "Poly " & GridPoly(indx, 2).Value & "," & GridPoly(indx, 3).Value & "," & GridPoly(indx, 4).Value & "," & GridPoly(indx, 5).Value & "," & GridPoly(indx, 6).Value & "," & GridPoly(indx, 7).Value & "," & GridPoly(indx, 8).Value & vbCrLf
+                newo = newo & "Poly " & GridPoly(indx, 2).Value & "," & GridPoly(indx, 3).Value & "," & GridPoly(indx, 4).Value & "," & GridPoly(indx, 5).Value & "," & GridPoly(indx, 6).Value & "," & GridPoly(indx, 8).Value & "," & GridPoly(indx, 9).Value & vbCrLf
             Next
         End If
 

@@ -138,7 +138,7 @@ Partial Public Class frmInfo
             Case "btnData"
                 RefGrid(GridData)
             Case "btnColors"
-                RefGrid(Nothing)
+                RefGrid(GridColor)
             Case "btnPoly"
                 RefGrid(GridPoly)
             Case "btnAnimX"
@@ -189,6 +189,8 @@ Partial Public Class frmInfo
     ''' The optional arguments let this serve both as a grid event handler and as a direct call.
     ''' </summary>
     Public Sub UpdateCounts(Optional sender As System.Object = Nothing, Optional e As SourceGrid2.PositionEventArgs = Nothing)
+        ' Raised by a grid (e is given) only after the user has stored a new cell value.
+        If e IsNot Nothing Then ObjectChanged(True)
         ' Minus one leaves out the header row, e.g. a header plus 5 entries shows 5.
         cntColors.Text = GridColor.RowsCount - 1
         cntData.Text = GridData.RowsCount - 1

@@ -9,10 +9,10 @@ Partial Public Class frmInfo
         ' GetCell returns.
         Dim objVirtGrid As Object
         ' The menu item's text, with spaces turned into underscores, must equal a ContextMenuItems
-        ' member name. For example, "Delete Polygon" becomes Delete_Polygon. Renaming a menu item
+        ' member name. For example, "Delete Selected Polygon" becomes Delete_Selected_Polygon. Renaming a menu item
         ' without renaming the enum member breaks this lookup.
         Select Case CInt(TypeDescriptor.GetConverter(m_Enum).ConvertFrom(Replace(sender.ToString(), " ", "_")))
-            Case ContextMenuItems.Delete_Polygon
+            Case ContextMenuItems.Delete_Selected_Polygon
                 If Me.GridPoly.Selection.SelectedRows.Length > 0 Then
                     If MsgBox("Are you sure that you would like to delete the " & Me.GridPoly.Selection.SelectedRows.Length & " selected Polygon(s)?", MsgBoxStyle.YesNo, "Delete Polygons") = MsgBoxResult.Yes Then
                         Me.Cursor = Cursors.WaitCursor
@@ -50,7 +50,7 @@ Partial Public Class frmInfo
                         Me.Cursor = Cursors.Default
                     End If
                 End If
-            Case ContextMenuItems.Delete_AnimX
+            Case ContextMenuItems.Delete_Selected_AnimX
                 If Me.GridAnimX.Selection.SelectedRows.Length > 0 Then
                     If MsgBox("Are you sure that you would like to delete the " & Me.GridAnimX.Selection.SelectedRows.Length & " selected Anim-X Definition(s)?", MsgBoxStyle.YesNo, "Delete AnimX") = MsgBoxResult.Yes Then
                         Me.Cursor = Cursors.WaitCursor
@@ -72,7 +72,7 @@ Partial Public Class frmInfo
                         Me.Cursor = Cursors.Default
                     End If
                 End If
-            Case ContextMenuItems.Delete_AnimY
+            Case ContextMenuItems.Delete_Selected_AnimY
                 If Me.GridAnimY.Selection.SelectedRows.Length > 0 Then
                     If MsgBox("Are you sure that you would like to delete the " & Me.GridAnimY.Selection.SelectedRows.Length & " selected Anim-Y Definition(s)?", MsgBoxStyle.YesNo, "Delete AnimY") = MsgBoxResult.Yes Then
                         Me.Cursor = Cursors.WaitCursor
@@ -92,7 +92,7 @@ Partial Public Class frmInfo
                         Me.Cursor = Cursors.Default
                     End If
                 End If
-            Case ContextMenuItems.Delete_AnimZ
+            Case ContextMenuItems.Delete_Selected_AnimZ
                 If Me.GridAnimZ.Selection.SelectedRows.Length > 0 Then
                     If MsgBox("Are you sure that you would like to delete the " & Me.GridAnimZ.Selection.SelectedRows.Length & " selected Anim-Z Definition(s)?", MsgBoxStyle.YesNo, "Delete AnimZ") = MsgBoxResult.Yes Then
                         Me.Cursor = Cursors.WaitCursor
@@ -112,7 +112,7 @@ Partial Public Class frmInfo
                         Me.Cursor = Cursors.Default
                     End If
                 End If
-            Case ContextMenuItems.Delete_Color
+            Case ContextMenuItems.Delete_Selected_Color
                 Dim iDelCount As Integer = 0
                 Dim iSkipCount As Integer = 0
                 If Me.GridColor.Selection.SelectedRows.Length > 0 Then
@@ -151,7 +151,7 @@ Partial Public Class frmInfo
                         MsgBox("All of the Selected Colors are in use by one or more Polygons and cannot be deleted at this point.", MsgBoxStyle.OkOnly, "Cannot Delete Colors")
                     End If
                 End If
-            Case ContextMenuItems.Delete_Data_Point
+            Case ContextMenuItems.Delete_Selected_Point
                 Dim iDelCount As Integer = 0
                 Dim iSkipCount As Integer = 0
                 If Me.GridData.Selection.SelectedRows.Length > 0 Then
@@ -193,7 +193,7 @@ Partial Public Class frmInfo
                         MsgBox("All of the Selected Data Points are in use by one or more Polygons or Animation Definitions and cannot be deleted at this point.", MsgBoxStyle.OkOnly, "Cannot Delete Data Points")
                     End If
                 End If
-            Case ContextMenuItems.Delete_3D_Ball
+            Case ContextMenuItems.Delete_Selected_3DBalls
                 Dim iDelCount As Integer = 0
                 Dim iSkipCount As Integer = 0
                 If Me.GridData.Selection.SelectedRows.Length > 0 Then
@@ -233,7 +233,7 @@ Partial Public Class frmInfo
                         MsgBox("All of the Selected 3D Balls are in use by one or more Animation Definitions and cannot be deleted at this point.", MsgBoxStyle.OkOnly, "Cannot Delete 3D Balls")
                     End If
                 End If
-            Case ContextMenuItems.Insert_3D_Ball
+            Case ContextMenuItems.Add_New_3DBall
                 ' Layout is suspended while the row's cells are built, then resumed and refreshed
                 ' once.
                 Me.GridData.SuspendLayout()
@@ -247,15 +247,15 @@ Partial Public Class frmInfo
                 ' column 2, for editing.
                 Me.GridData.Item(Me.GridData.RowsCount - 1, 2).Focus()
                 ObjectChanged(True)
-            Case ContextMenuItems.Insert_Anim_X
+            Case ContextMenuItems.Add_New_AnimX
                 ' Animation rows are added through ShowAnimInput instead of being built here, with
                 ' the axis passed as a letter.
                 ShowAnimInput("X")
-            Case ContextMenuItems.Insert_Anim_Y
+            Case ContextMenuItems.Add_New_AnimY
                 ShowAnimInput("Y")
-            Case ContextMenuItems.Insert_Anim_Z
+            Case ContextMenuItems.Add_New_AnimZ
                 ShowAnimInput("Z")
-            Case ContextMenuItems.Insert_Color
+            Case ContextMenuItems.Add_New_Color
                 Me.GridColor.SuspendLayout()
                 ' Both the row position and the second argument are the current RowsCount. The new
                 ' colour starts with the three values 255, 255, 255.
@@ -264,14 +264,14 @@ Partial Public Class frmInfo
                 Me.GridColor.Refresh()
                 Me.GridColor.Item(Me.GridColor.RowsCount - 1, 2).Focus()
                 ObjectChanged(True)
-            Case ContextMenuItems.Insert_Data_Point
+            Case ContextMenuItems.Add_New_Data_Point
                 Me.GridData.SuspendLayout()
                 BuildDataPointItem(Me.GridData.RowsCount, 0, 0, 0)
                 Me.GridData.ResumeLayout()
                 Me.GridData.Refresh()
                 Me.GridData.Item(Me.GridData.RowsCount - 1, 2).Focus()
                 ObjectChanged(True)
-            Case ContextMenuItems.Insert_Polygon
+            Case ContextMenuItems.Add_New_Polygon
                 Me.GridPoly.SuspendLayout()
                 ' A new polygon starts with corner values 0, 1, 2 and 3 and colour value 1,
                 ' followed by 255 and 10.

@@ -117,13 +117,13 @@ Partial Public Class frmInfo
             ' The button's Tag picks the axis. Under Option Compare Text, "x" matches "X" as well.
             Select Case btnAAdd.Tag
                 Case "X"
-                    iAnimCurCount = AXCnt
+                    iAnimCurCount = GridAnimX.RowsCount - 1
                     iAnimCurAIndex = iAnimXU
                 Case "Y"
-                    iAnimCurCount = AYCnt
+                    iAnimCurCount = GridAnimY.RowsCount - 1
                     iAnimCurAIndex = iAnimYU
                 Case "Z"
-                    iAnimCurCount = AZCnt
+                    iAnimCurCount = GridAnimZ.RowsCount - 1
                     iAnimCurAIndex = iAnimZU
             End Select
 
