@@ -371,14 +371,14 @@ Module CommandLine
                         If IsNumeric(Right(ThisCmdLine, Len(ThisCmdLine) - Len(sTmp))) Then
                             vTel = CInt(Right(ThisCmdLine, Len(ThisCmdLine) - Len(sTmp)))
                             If vTel = 1 Then
-                                CmdLineToolSettings.NewColPerObj = vTel
+                                CmdLineToolSettings.NewFilePerObj = vTel
                             End If
                         End If
                     Case "/addcolpobj:"
                         If IsNumeric(Right(ThisCmdLine, Len(ThisCmdLine) - Len(sTmp))) Then
                             vTel = CInt(Right(ThisCmdLine, Len(ThisCmdLine) - Len(sTmp)))
                             If vTel = 1 Then
-                                CmdLineToolSettings.NewFilePerObj = vTel
+                                CmdLineToolSettings.NewColPerObj = vTel
                             End If
                         End If
                     Case "/keepcmts:"

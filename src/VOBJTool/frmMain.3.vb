@@ -221,6 +221,241 @@ Partial Public Class frmMain
         End If
     End Sub
 
+    Private Sub Main_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
+        Call ReadOptimizationSettings()  'BEFORE ANYTHING ELSE, PULL IN THE SESSION OPTIMIZATIONS()
+        ' Debugging is switched on only by the exact setting "1".
+        If GetProgramSetting("optdebug") = "1" Then DebuggingEnabled = True
+        CheckCommandLineOptions() 'check for CMDLine options
+
+        If GetProgramSetting("optcheckforupd") = "1" Then
+            ' A return of 1 means a newer version exists. DownloadUpdate returns -1 on failure.
+            If CheckForProgramUpdates() = 1 Then
+                If MsgBox("A new Update for the Tool is available. Would you like to Download and Install the new Version?", MsgBoxStyle.YesNo, "A New Version is Available") = vbYes Then
+                    If DownloadUpdate() = -1 Then
+                        MsgBox("I am sorry, but I am unable to download or install the new version of the tool. Please visit http://www.vobjtool-updates.example/vobjtool and download the new version of the tool manually or try again later.")
+                    End If
+                End If
+            End If
+        End If
+
+        Me.Text = ApplicationTitle & " V" & VersionNumber
+        Version.Text = VersionNumber
+        In1.AllowDrop = True
+        In2.AllowDrop = True
+        ' Centres the form on the primary screen's working area. For example, a working height of
+        ' 1040 and a form height of 400 give Top = 320.
+        Me.Top = CInt((Screen.PrimaryScreen.WorkingArea.Height / 2) - (Me.Height / 2))
+        Me.Left = CInt((Screen.PrimaryScreen.WorkingArea.Width / 2) - (Me.Width / 2))
+        Call ReadOptimizationSettings()
+        AddButtons() 'ADD THE NEW BUTTONS
+        ' The group colours are saved while Formloaded is still False, so no ValidateForm pass can
+        ' have recoloured them yet.
+        BackupGroupBackColor(grpInput)
+        BackupGroupBackColor(grpAdjust)
+        BackupGroupBackColor(grpMerge)
+        BackupGroupBackColor(grpClone)
+        BackupGroupBackColor(grpOutput)
+        CreateFormToolTips()
+        GetSettings()
+        SettingsStringsToArrays()
+        ' Set after the settings are loaded, so changes made by GetSettings do not trigger
+        ' validation. PositionControls and ReadMainToolSettings run with validation active.
+        Formloaded = True
+        PositionControls()
+        Call ReadMainToolSettings()
+    End Sub
+
+    Private Sub AddButtons()
+        'Add help
+        btnHelp = New GButton
+        btnHelp.BeginColor = ColorRGBtoColor(ColorStringToRGB("Color [A=255,R=0,G=0,B=0]"))
+        btnHelp.EndColor = ColorRGBtoColor(ColorStringToRGB("Color [A=255,R=153,G=153,B=255]"))
+        btnHelp.Name = "btnHelp"
+        btnHelp.Font = New System.Drawing.Font("Verdana", 14, FontStyle.Bold)
+        btnHelp.FlatStyle = Windows.Forms.FlatStyle.Standard
+        btnHelp.UseMnemonic = True
+        btnHelp.ForeColor = Color.White
+        btnHelp.Text = "?"
+        btnHelp.Width = 50
+        btnHelp.Height = 50
+        btnHelp.Enabled = True
+        btnHelp.Cursor = Cursors.Hand
+        btnHelp.CreateControl()
+        Me.Controls.Add(btnHelp)
+        AddHandler btnHelp.Click, AddressOf btnHelp_Click
+
+        'the tool windows
+        btnTools = New GButton
+        btnTools.BeginColor = Color.Blue
+        btnTools.EndColor = Color.White
+        btnTools.Name = "btnTools"
+        btnTools.Font = New System.Drawing.Font("Verdana", 12, FontStyle.Bold)
+        btnTools.FlatStyle = Windows.Forms.FlatStyle.Standard
+        btnTools.UseMnemonic = True
+        btnTools.ForeColor = Color.White
+        btnTools.Text = "&Tools"
+        btnTools.Width = 75
+        btnTools.Height = 50
+        btnTools.Enabled = True
+        btnTools.Cursor = Cursors.Hand
+        btnTools.CreateControl()
+        Me.Controls.Add(btnTools)
+        AddHandler btnTools.Click, AddressOf btnTools_Click
+
+        btnObjGen = New GButton
+        btnObjGen.BeginColor = Color.Blue
+        btnObjGen.EndColor = Color.White
+        btnObjGen.Name = "btnObjGen"
+        btnObjGen.Font = New System.Drawing.Font("Verdana", 12, FontStyle.Bold)
+        btnObjGen.FlatStyle = Windows.Forms.FlatStyle.Standard
+        btnObjGen.UseMnemonic = True
+        btnObjGen.ForeColor = Color.White
+        btnObjGen.Text = "&ObjGen"
+        btnObjGen.Width = 85
+        btnObjGen.Height = 50
+        btnObjGen.Enabled = True
+        btnObjGen.Cursor = Cursors.Hand
+        btnObjGen.CreateControl()
+        Me.Controls.Add(btnObjGen)
+        AddHandler btnObjGen.Click, AddressOf btnObjGen_Click
+
+        btnSet = New GButton
+        btnSet.BeginColor = Color.Blue
+        btnSet.EndColor = Color.White
+        btnSet.Name = "btnSet"
+        btnSet.Font = New System.Drawing.Font("Verdana", 12, FontStyle.Bold)
+        btnSet.FlatStyle = Windows.Forms.FlatStyle.Standard
+        btnSet.UseMnemonic = True
+        btnSet.ForeColor = Color.White
+        btnSet.Text = "&Set"
+        btnSet.Width = 60
+        btnSet.Height = 50
+        btnSet.Enabled = True
+        btnSet.Cursor = Cursors.Hand
+        btnSet.CreateControl()
+        Me.Controls.Add(btnSet)
+        AddHandler btnSet.Click, AddressOf btnSet_Click
+
+        ' Edit and Go start disabled; ValidateForm enables them for valid input.
+        btnEdit = New GButton
+        btnEdit.BeginColor = Color.Blue
+        btnEdit.EndColor = Color.White
+        btnEdit.Name = "btnEdit"
+        btnEdit.Font = New System.Drawing.Font("Verdana", 12, FontStyle.Bold)
+        btnEdit.FlatStyle = Windows.Forms.FlatStyle.Standard
+        btnEdit.UseMnemonic = True
+        btnEdit.ForeColor = Color.White
+        btnEdit.Text = "&Edit"
+        btnEdit.Width = 60
+        btnEdit.Height = 50
+        btnEdit.Enabled = False
+        btnEdit.Cursor = Cursors.Hand
+        btnEdit.CreateControl()
+        Me.Controls.Add(btnEdit)
+        AddHandler btnEdit.Click, AddressOf btnEdit_Click
+
+        btnGo = New GButton
+        btnGo.BeginColor = Color.Green
+        btnGo.EndColor = Color.White
+        btnGo.Name = "btnGo"
+        btnGo.Font = New System.Drawing.Font("Verdana", 12, FontStyle.Bold)
+        btnGo.FlatStyle = Windows.Forms.FlatStyle.Standard
+        btnGo.UseMnemonic = True
+        btnGo.ForeColor = Color.White
+        btnGo.Text = "&Go"
+        btnGo.Width = 70
+        btnGo.Height = 50
+        btnGo.Enabled = False
+        btnGo.Cursor = Cursors.Hand
+        btnGo.CreateControl()
+        Me.Controls.Add(btnGo)
+        AddHandler btnGo.Click, AddressOf btnGo_Click
+
+        btnQuit = New GButton
+        btnQuit.BeginColor = Color.Red
+        btnQuit.EndColor = Color.White
+        btnQuit.Name = "btnQuit"
+        btnQuit.Font = New System.Drawing.Font("Verdana", 12, FontStyle.Bold)
+        btnQuit.FlatStyle = Windows.Forms.FlatStyle.Standard
+        btnQuit.UseMnemonic = True
+        btnQuit.ForeColor = Color.White
+        btnQuit.Text = "&QUIT"
+        btnQuit.Width = 75
+        btnQuit.Height = 50
+        btnQuit.Enabled = True
+        btnQuit.Cursor = Cursors.Hand
+        btnQuit.CreateControl()
+        Me.Controls.Add(btnQuit)
+        AddHandler btnQuit.Click, AddressOf btnQuit_Click
+    End Sub
+
+    Private Sub PositionControls()
+        ' Help and the tool windows run left to right from 10 with 10 pixel gaps; Quit is
+        ' right-aligned and Go sits left of it. Me.Height includes the title bar and borders, so
+        ' the extra 40 pixels lift the buttons into the client area.
+        If btnHelp IsNot Nothing Then
+            btnHelp.Top = Me.Height - btnHelp.Height - 40
+            btnHelp.Left = 10
+            btnHelp.Visible = True
+            btnHelp.BringToFront()
+        End If
+        If btnTools IsNot Nothing Then
+            btnTools.Top = Me.Height - btnTools.Height - 40
+            btnTools.Left = btnHelp.Left + btnHelp.Width + 10
+            btnTools.Visible = True
+            btnTools.BringToFront()
+        End If
+        If btnObjGen IsNot Nothing Then
+            btnObjGen.Top = Me.Height - btnObjGen.Height - 40
+            btnObjGen.Left = btnTools.Left + btnTools.Width + 10
+            btnObjGen.Visible = True
+            btnObjGen.BringToFront()
+        End If
+        If btnSet IsNot Nothing Then
+            btnSet.Top = Me.Height - btnSet.Height - 40
+            btnSet.Left = btnObjGen.Left + btnObjGen.Width + 10
+            btnSet.Visible = True
+            btnSet.BringToFront()
+        End If
+        If btnEdit IsNot Nothing Then
+            btnEdit.Top = Me.Height - btnEdit.Height - 40
+            btnEdit.Left = btnSet.Left + btnSet.Width + 10
+            btnEdit.Visible = True
+            btnEdit.BringToFront()
+        End If
+        If btnQuit IsNot Nothing Then
+            btnQuit.Top = Me.Height - btnQuit.Height - 40
+            btnQuit.Left = Me.Width - btnQuit.Width - 20
+            btnQuit.Visible = True
+            btnQuit.BringToFront()
+        End If
+        If btnGo IsNot Nothing Then
+            btnGo.Top = Me.Height - btnGo.Height - 40
+            btnGo.Left = btnQuit.Left - btnGo.Width - 20
+            btnGo.Visible = True
+            btnGo.BringToFront()
+        End If
+    End Sub
+
+    Private Sub frmMain_Resize(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Resize
+        PositionControls()
+    End Sub
+
+    ''' <summary>
+    ''' The child windows open at the position kept here (MainFormTopPosition/MainFormLeftPosition).
+    ''' </summary>
+    Private Sub frmMain_Move(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Move, Me.ResizeEnd
+        MainFormTopPosition = Me.Top
+        MainFormLeftPosition = Me.Left
+    End Sub
+
+    ''' <summary>
+    ''' Closing the window keeps the values as Quit does, so the next start restores them.
+    ''' </summary>
+    Private Sub frmMain_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
+        SaveMainToolSettings()
+    End Sub
+
     Private Sub btnHelp_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
         LaunchHelp("index.html")
     End Sub

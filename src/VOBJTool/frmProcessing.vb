@@ -265,6 +265,7 @@ Public Class frmProcessing
         btnCancel.Cursor = Cursors.Hand
         btnCancel.DialogResult = DialogResult.OK
         btnCancel.CreateControl()
+        Me.Controls.Add(btnCancel)
         AddHandler btnCancel.Click, AddressOf btnCancel_Click
 
         ' Display a progressBar1 on the form

@@ -487,50 +487,6 @@ Partial Public Class frmMain
     End Sub
 
 
-    Private Sub Main_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
-        Call ReadOptimizationSettings()  'BEFORE ANYTHING ELSE, PULL IN THE SESSION OPTIMIZATIONS()
-        ' Debugging is switched on only by the exact setting "1".
-        If GetProgramSetting("optdebug") = "1" Then DebuggingEnabled = True
-        CheckCommandLineOptions() 'check for CMDLine options
-
-        If GetProgramSetting("optcheckforupd") = "1" Then
-            ' A return of 1 means a newer version exists. DownloadUpdate returns -1 on failure.
-            If CheckForProgramUpdates() = 1 Then
-                If MsgBox("A new Update for the Tool is available. Would you like to Download and Install the new Version?", MsgBoxStyle.YesNo, "A New Version is Available") = vbYes Then
-                    If DownloadUpdate() = -1 Then
-                        MsgBox("I am sorry, but I am unable to download or install the new version of the tool. Please visit http://www.vobjtool-updates.example/vobjtool and download the new version of the tool manually or try again later.")
-                    End If
-                End If
-            End If
-        End If
-
-        Me.Text = ApplicationTitle & " V" & VersionNumber
-        Version.Text = VersionNumber
-        In1.AllowDrop = True
-        In2.AllowDrop = True
-        ' Centres the form on the primary screen's working area. For example, a working height of
-        ' 1040 and a form height of 400 give Top = 320.
-        Me.Top = CInt((Screen.PrimaryScreen.WorkingArea.Height / 2) - (Me.Height / 2))
-        Me.Left = CInt((Screen.PrimaryScreen.WorkingArea.Width / 2) - (Me.Width / 2))
-        Call ReadOptimizationSettings()
-        AddButtons() 'ADD THE NEW BUTTONS
-        ' The group colours are saved while Formloaded is still False, so no ValidateForm pass can
-        ' have recoloured them yet.
-        BackupGroupBackColor(grpInput)
-        BackupGroupBackColor(grpAdjust)
-        BackupGroupBackColor(grpMerge)
-        BackupGroupBackColor(grpClone)
-        BackupGroupBackColor(grpOutput)
-        CreateFormToolTips()
-        GetSettings()
-        SettingsStringsToArrays()
-        ' Set after the settings are loaded, so changes made by GetSettings do not trigger
-        ' validation. PositionControls and ReadMainToolSettings run with validation active.
-        Formloaded = True
-        PositionControls()
-        Call ReadMainToolSettings()
-    End Sub
-
 
     Private Sub btnHelp_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
         'Launch Program Documentation
