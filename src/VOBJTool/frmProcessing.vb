@@ -81,7 +81,7 @@ Public Class frmProcessing
         End If
     End Sub
 
-    Private Sub frmProcessing_Activated(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Activated
+    Private Sub frmProcessing_Activated(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Activated, Me.Shown
         frmActivated()
     End Sub
 
