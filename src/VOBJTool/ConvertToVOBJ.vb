@@ -22,7 +22,7 @@ Public Class ConvertToVOBJ
     Public Alpha As Integer = 255
     Public Shadow As Integer = 10
     Public Precision As Integer = -1
-    Public ScaleFactor As Long = 1
+    Public ScaleFactor As Double = 1
     Public NewFilePerObj As Integer = 0
     Public PreserveCmts As Integer = 1
     Public NewColPerObj As Integer = 1
@@ -161,7 +161,6 @@ Public Class ConvertToVOBJ
             Objects(Count).ObjName = Name
         End If
         Objects(Count).Vectors.Precision = Me.Precision
-        Objects(Count).Vectors.SF = Me.ScaleFactor
         Objects(Count).Vectors.OffX = Me.OffX
         Objects(Count).Vectors.OffY = Me.OffY
         Objects(Count).Vectors.OffZ = Me.OffZ
@@ -393,6 +392,7 @@ Public Class ConvertToVOBJ
 
                 ' Built from the already shifted polygons.
                 Me.Objects(i).Quads = Me.Objects(i).Polygons.CreateQuadPolyList()
+                Me.Objects(i).Quads.PreserveCmts = Me.PreserveCmts
                 ' In the combined file, each object's point indices continue after the points of
                 ' the earlier objects. With 8 points in object 0 and Pointoffset starting at 0,
                 ' object 1's quads are shifted by 8.

@@ -22,7 +22,7 @@ Public Class Converter
     Public Alpha As Integer = &HFF
     Public Shadow As Integer = &HA
     Public Precision As Integer = -1
-    Public ScaleFactor As Long = 1
+    Public ScaleFactor As Double = 1
 
     Public NewFilePerObj As Integer = 0
     Public PreserveCmts As Integer = 1
@@ -136,9 +136,10 @@ Public Class Converter
 
         convertTo.Init()
 
-        ' Errors raised by the reader are ignored here, so Terminate always runs.
+        ' An error raised by the reader ends its run; its text is reported and Terminate still runs.
         On Error Resume Next
         oRef.ConvertObject(Me.In3, Me.Out3, convertTo)
+        If Err.Number <> 0 Then Me.OutMessage &= "Conversion failed: " & Err.Description & "<br>"
 
         On Error GoTo 0
         convertTo.Terminate()

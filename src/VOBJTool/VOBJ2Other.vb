@@ -276,7 +276,7 @@ Public Class VOBJ2Other
             Do
                 ' Search the upper and lower subarrays, working towards 
                 ' the center, and swapping pairs which are out of order. 
-                Do While loSwap < hiSwap And vec(SortField, loSwap) <= pivot(SortField)
+                Do While loSwap < hiSwap AndAlso vec(SortField, loSwap) <= pivot(SortField)
                     loSwap = loSwap + 1
                 Loop
                 Do While vec(SortField, hiSwap) > pivot(SortField)

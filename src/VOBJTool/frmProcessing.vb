@@ -467,9 +467,9 @@ Public Class frmProcessing
             oConverter.PreserveCmts = ToolsArg.PreserveCmts
             oConverter.AutoScale = ToolsArg.AutoScale
             oConverter.CenterObject = ToolsArg.CenterObject
-            ' CLng rounds to whole numbers with banker's rounding, so a scale of 2.5 reaches the
-            ' converter as 2 and a shift of 3.5 as 4.
-            oConverter.ScaleFactor = CLng(ToolsArg.ScaleFactor)
+            ' CLng rounds the shifts to whole numbers with banker's rounding, so 3.5 reaches the
+            ' converter as 4.
+            oConverter.ScaleFactor = CDbl(ToolsArg.ScaleFactor)
             oConverter.OffX = CLng(ToolsArg.ShiftX)
             oConverter.OffY = CLng(ToolsArg.ShiftY)
             oConverter.OffZ = CLng(ToolsArg.ShiftZ)

@@ -652,6 +652,7 @@ Public Class frmTools
         ToolP.DefColR = ColBaseR.Text
         ToolP.Shadow = Shadow.Text
         ToolP.Alpha = Alpha.Text
+        ToolP.ScaleFactor = ScaleFactor.Text
         ''toggle controls
         If AutoScaleOn.Checked = True Then ToolP.AutoScale = 1
         If SplitOn.Checked = True Then ToolP.NewFilePerObj = 1
