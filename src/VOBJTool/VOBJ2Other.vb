@@ -165,7 +165,8 @@ Public Class VOBJ2Other
                         mData = mData & "Texture Null" & vbCrLf
                         CurMaterial = NewMaterial
                     End If
-                    mData = mData & "Quad " & oV.PolygonIndex(i).P1 & " " & oV.PolygonIndex(i).P2 & " " & oV.PolygonIndex(i).P3 & " " & oV.PolygonIndex(i).P4 & vbCrLf
+                    ' RWX vertex indices are 1-based, so stored index 0 becomes 1.
+                    mData = mData & "Quad " & oV.PolygonIndex(i).P1 + 1 & " " & oV.PolygonIndex(i).P2 + 1 & " " & oV.PolygonIndex(i).P3 + 1 & " " & oV.PolygonIndex(i).P4 + 1 & vbCrLf
                     My.Application.DoEvents()
                 Next
 
