@@ -1,5 +1,10 @@
 Option Compare Text
+Imports System.Reflection
 Imports VOBJTool
+
+' The job tests drive the program's default forms and its settings table, which are shared, so
+' the test classes must not run at the same time.
+<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
 
 ''' <summary>
 ''' ClsVOBJ: reading and writing both formats, the transform, clone and merge through
@@ -54,6 +59,64 @@ Public Class ClsVOBJTests
     Private Function Vec(ByVal ParamArray aLines() As String) As ClsVOBJ
         Return Load("FX=Vector" & vbCrLf & "Name=T" & vbCrLf & "Color 1,10,20,30" & vbCrLf & Join(aLines, vbCrLf))
     End Function
+
+    ''' <summary>
+    ''' The main job as the Go button runs it: frmMain's fields, then frmProcessing on task "main"
+    ''' (load, transform, clone, merge, clean-up with the default settings, write).
+    ''' </summary>
+    <Fact>
+    Public Sub MainJobTransformsClonesMergesCleansAndWrites()
+        Dim sDir As String = Path.Combine(Path.GetTempPath(), "clsvobjjob" & Guid.NewGuid().ToString("N"))
+        Directory.CreateDirectory(sDir)
+        Dim sIn As String = Path.Combine(sDir, "pyr.vobj")
+        Dim sIn2 As String = Path.Combine(sDir, "second.vobj")
+        Dim sOut As String = Path.Combine(sDir, "out.vobj")
+        ' point 5 repeats point 0, colour 2 is black, polygon 3 is a triangle at P1=P2 with alpha 0
+        File.WriteAllText(sIn, Pyramid.Replace("Color 2,255,255,255", "Color 2,0,0,0").Replace("AnimY", "Data 0,50,0" & vbCrLf & "Poly 5,5,1,3,2,0,10" & vbCrLf & "AnimY"))
+        File.WriteAllText(sIn2, "FX=Vector" & vbCrLf & "Name=Second" & vbCrLf & "Color 1,1,2,3" & vbCrLf & "Data 0,0,0" & vbCrLf & "Data 1,0,0" & vbCrLf & "Data 0,1,0" & vbCrLf & "Poly 0,1,2,0,1,255,10")
+        Dim iPrec As Integer = ProgSettings.iprecision
+        Try
+            ProgSettings.NumProgSettings = 0
+            ProgSettings.CreateDefaultProgramSettings()
+            ProgSettings.iprecision = 1
+            Dim oForms As Object = GetType(frmMain).Assembly.GetType("My.MyProject").GetProperty("Forms", BindingFlags.NonPublic Or BindingFlags.Static).GetValue(Nothing)
+            Dim fm As frmMain = oForms.frmMain
+            fm.InUseFile.Checked = True
+            fm.In1.Text = sIn
+            fm.In2.Text = sIn2
+            fm.Out.Text = sOut
+            fm.RotateX.Text = "90"
+            fm.CenterXOn.Checked = True
+            fm.SizeY.Text = "2"
+            fm.PosZ.Text = "0.3"
+            fm.DistX.Text = "200"
+            Interfaces.sTask = "main"
+            Dim fp As frmProcessing = oForms.frmProcessing
+            fp.Show()
+            fp.frmActivated()
+            fp.Close()
+
+            Dim oV As New ClsVOBJ
+            oV.LoadObjectFromFile(sOut)
+            Assert.Equal("Pyramid & Co & Pyramid & Co & Second", oV.Name)
+            ' 6 points less the duplicate, twice, plus 3; the clone 200 to the right
+            Assert.Equal(13, oV.PointCount)
+            Assert.Equal(7, oV.PolyCount)
+            ' (0,50,0) turned 90 degrees about X, Y scaled by 2, Z shifted by 0.3, rounded to 0.1
+            Assert.Equal("0,0,50.3", Pt(oV, 0).X & "," & Pt(oV, 0).Y & "," & Pt(oV, 0).Z)
+            Assert.Equal("200,0,50.3", Pt(oV, 5).X & "," & Pt(oV, 5).Y & "," & Pt(oV, 5).Z)
+            Assert.Equal("-50,-100,-49.7", Pt(oV, 1).X & "," & Pt(oV, 1).Y & "," & Pt(oV, 1).Z)
+            ' the triangle references the kept point and repeats at P1 = P4
+            Assert.Equal("0130", PolyStr(oV.PolygonIndex(2)))
+            Assert.Equal(10, oV.PolygonIndex(2).Alpha)
+            Assert.Equal(3, oV.ColorCount)
+            Assert.Equal(10, oV.ColorByID(oV.PolygonIndex(1).Color).R)
+            Assert.Equal(2, oV.AnimCount)
+        Finally
+            ProgSettings.iprecision = iPrec
+            Directory.Delete(sDir, True)
+        End Try
+    End Sub
 
     <Fact>
     Public Sub VectorFileReadsWritesAndReadsBack()
