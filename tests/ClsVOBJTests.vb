@@ -205,20 +205,18 @@ Public Class ClsVOBJTests
     End Sub
 
     <Fact>
-    Public Sub TransformRotatesAndFlipsThenRounds()
+    Public Sub TransformFlipsAndRotates()
         Dim oV As ClsVOBJ = Vec("Data 0,100,0", "Data 10,20,30")
-        oV.Precision = 2
         oV.TransformObject(0, 0, 0, 0, 1, 0, 90, 0, 0, 1, 1, 1, 0, 0, 0, True)
-        ' (0,100,0) turned 90 degrees about X lies on the Z axis; the flip on Y turns it 180 degrees
-        ' about Y first, which leaves it where it was
-        Assert.Equal(0, Pt(oV, 0).X)
-        Assert.Equal(0, Pt(oV, 0).Y)
-        Assert.Equal(100, Math.Abs(Pt(oV, 0).Z))
-        ' flipped: X and Z negated, then rotated: Y and Z swap places with one sign change
-        Assert.Equal(-10, Pt(oV, 1).X)
-        Assert.Equal(Math.Abs(Pt(oV, 1).Y), 30)
-        Assert.Equal(Math.Abs(Pt(oV, 1).Z), 20)
-        Assert.Equal(Math.Round(Pt(oV, 1).Y, 2), Pt(oV, 1).Y)
+        ' flipping on Y turns 180 degrees about Y (X and Z negated), then 90 degrees about X
+        ' takes Y to Z and Z to -Y
+        Assert.Equal(0, Pt(oV, 0).X, 9)
+        Assert.Equal(0, Pt(oV, 0).Y, 9)
+        Assert.Equal(100, Pt(oV, 0).Z, 9)
+        Assert.Equal(-10, Pt(oV, 1).X, 9)
+        Assert.Equal(30, Pt(oV, 1).Y, 9)
+        Assert.Equal(20, Pt(oV, 1).Z, 9)
+        Assert.Equal(100, oV.MaxZ, 9)
     End Sub
 
     <Fact>

@@ -8,7 +8,7 @@ Namespace VOBJTool
 ''' rotation helpers use table lookups instead of trig calls.
 ''' </summary>
 Public Class VectorMath
-    Public PI As Double = 3.1415626
+    Public PI As Double = Math.PI
     Private Constant As Double = 360 * Math.Sqrt(PI)
     ''' <summary>
     ''' Upper bound 360 gives 361 entries, so both 0 and 360 degrees are valid indexes.
