@@ -222,6 +222,9 @@ Public Class MainWindowTests
                        ' In file mode the output must not be a folder; in folder mode it must be one.
                        frm.Out.Text = Win(d)
                        Assert.False(go.Enabled)
+                       ' A root folder, as met while typing or deleting a path, has no parent.
+                       frm.Out.Text = "\"
+                       Assert.False(go.Enabled)
                        frm.InUseFolder.Checked = True
                        frm.In1.Text = Win(d)
                        Assert.True(go.Enabled)

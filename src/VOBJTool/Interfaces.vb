@@ -306,7 +306,7 @@ Namespace VOBJTool
                             End If
 
                         Case "RO" 'Contained Within an Existing Directory
-                            If Not My.Computer.FileSystem.DirectoryExists(My.Computer.FileSystem.GetParentPath(sText)) Then
+                            If Not My.Computer.FileSystem.DirectoryExists(System.IO.Path.GetDirectoryName(sText)) Then
                                 ValueCheck = False
                             Else
                                 ValueCheck = True
