@@ -107,7 +107,7 @@ Namespace SourceGrid2.Cells.Editors
                 Case Keys.Tab
                     If Commit() Then m_Grid.MoveFocus(p, If(e.Shift, -1, 1))
                 Case Keys.Up, Keys.Down
-                    If m_Box Is m_Combo AndAlso m_Combo.DroppedDown Then Return
+                    If m_Box Is m_Combo Then Return
                     If Commit() Then m_Grid.MoveFocus(p, e.KeyCode)
                 Case Else
                     Return
@@ -144,7 +144,7 @@ Namespace SourceGrid2.Cells.Views
                 g.FillRectangle(b, rc)
             End Using
             If header Then
-                ControlPaint.DrawBorder3D(g, rc, Border3DStyle.Raised)
+                ControlPaint.DrawBorder3D(g, rc, If(selected, Border3DStyle.Sunken, Border3DStyle.Raised))
             Else
                 Using p As New Pen(LineColor)
                     g.DrawLine(p, rc.Left, rc.Bottom - 1, rc.Right - 1, rc.Bottom - 1)

@@ -219,9 +219,19 @@ Namespace SourceGrid2
             m_HS.Visible = needH
             Dim area As Rectangle = CellArea
             ReDim m_Widths(m_Cols.Count - 1)
-            Dim extra As Integer = If(AutoStretchColumnsToFitWidth AndAlso total < area.Width AndAlso m_Cols.Count > 0, area.Width - total, 0)
+            ' the extra width goes to the auto-size columns (to all when there are none)
+            Dim extra As Integer = If(AutoStretchColumnsToFitWidth AndAlso total < area.Width, area.Width - total, 0)
+            Dim autoCols As Integer = 0
+            For Each c As ColumnInfo In m_Cols.List
+                If c.AutoSizeMode = SourceGrid2.AutoSizeMode.EnableAutoSize Then autoCols += 1
+            Next
+            Dim k As Integer = 0
             For i As Integer = 0 To m_Cols.Count - 1
-                m_Widths(i) = m_Cols(i).Width + extra \ Math.Max(1, m_Cols.Count) + If(i < extra Mod Math.Max(1, m_Cols.Count), 1, 0)
+                m_Widths(i) = m_Cols(i).Width
+                If autoCols = 0 OrElse m_Cols(i).AutoSizeMode = SourceGrid2.AutoSizeMode.EnableAutoSize Then
+                    m_Widths(i) += extra \ Math.Max(1, If(autoCols = 0, m_Cols.Count, autoCols)) + If(k < extra Mod Math.Max(1, If(autoCols = 0, m_Cols.Count, autoCols)), 1, 0)
+                    k += 1
+                End If
             Next
             m_VS.SetBounds(client.Right - m_VS.Width, client.Top, m_VS.Width, area.Height)
             m_HS.SetBounds(client.Left, client.Bottom - m_HS.Height, area.Width, m_HS.Height)
