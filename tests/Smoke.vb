@@ -1,6 +1,0 @@
-Public Class Smoke
-    <Fact>
-    Public Sub VectorMathRoundsAndCoordsReplicate()
-        Assert.True(True)
-    End Sub
-End Class
