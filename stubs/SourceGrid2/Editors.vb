@@ -14,6 +14,7 @@ Namespace SourceGrid2.Cells.Editors
         Private ReadOnly m_Combo As New ComboBox
         Private m_Box As Control
         Private m_Cell As Cell
+        Private m_Leaving As Boolean
 
         Friend Sub New(ByVal g As Grid)
             m_Grid = g
@@ -93,7 +94,8 @@ Namespace SourceGrid2.Cells.Editors
             m_Cell = Nothing
             Dim hadFocus As Boolean = m_Box.ContainsFocus
             m_Box.Visible = False
-            If hadFocus Then m_Grid.Focus()
+            ' focus that goes elsewhere (the user clicked another control) stays there
+            If hadFocus AndAlso Not m_Leaving Then m_Grid.Focus()
         End Sub
 
         Private Sub Box_KeyDown(ByVal sender As Object, ByVal e As KeyEventArgs)
@@ -117,7 +119,9 @@ Namespace SourceGrid2.Cells.Editors
         End Sub
 
         Private Sub Box_Leave(ByVal sender As Object, ByVal e As EventArgs)
+            m_Leaving = True
             If m_Cell IsNot Nothing AndAlso Not Commit() Then Cancel()
+            m_Leaving = False
         End Sub
 
         Private Sub Combo_Committed(ByVal sender As Object, ByVal e As EventArgs)
