@@ -52,6 +52,7 @@ Public Class EditorTests
     ''' built; the editor is closed afterwards and a failure in the script is thrown here.
     ''' </summary>
     Private Shared Sub RunEditor(ByVal sFile As String, ByVal script As Action(Of frmInfo))
+        ' no rounding, as the main window's start leaves it when no precision is saved
         ProgSettings.iprecision = -1
         Dim fm As frmMain = DefaultForm("frmMain")
         fm.In1.Text = sFile
