@@ -29,7 +29,7 @@ Public Module ProgSettings
     Public Const PI = 3.1415626
     '===
     Public iOutExists As Integer 'what do you want the program to do, if an output file already exists?
-    Public iprecision As Integer
+    Public iprecision As Integer = -1
     '====
     Public aObjGrid As Object
     Public aObjInp As Object
