@@ -447,7 +447,7 @@ Namespace VOBJTool
             Dim hll As ProcessStartInfo
 
             hll = New ProcessStartInfo
-            hll.FileName = Chr(34) & "hh" & Chr(34)
+            hll.FileName = "hh"
 
             hll.Arguments = Chr(34) & "mk:@MSITStore:" & ProgSettings.sHelpPath & "::/" & sTopic & Chr(34)
 
@@ -508,7 +508,7 @@ Namespace VOBJTool
             Dim air As ProcessStartInfo
 
             air = New ProcessStartInfo
-            air.FileName = Chr(34) & sTempPath & Chr(34)
+            air.FileName = sTempPath
 
             air.Arguments = Chr(34) & sMeshFile & Chr(34) & " " & Chr(34) & "f" & Chr(34)
 
