@@ -1,5 +1,5 @@
-' Stand-in for the Windows HTML Help viewer "hh" (not part of this project). The script hh beside
-' this file starts it as: hh "mk:@MSITStore:<help file>::/<topic>". It renders no help; it shows in
+' Stand-in for the Windows HTML Help viewer "hh" (not part of this project). The script stubs/bin/hh
+' starts it as: hh "mk:@MSITStore:<help file>::/<topic>". It renders no help; it shows in
 ' a window which help file and topic it was asked for, and whether that file exists.
 
 Imports System
