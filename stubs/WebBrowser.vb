@@ -71,7 +71,7 @@ Public Class WebBrowser
         sText = Me.Text
         ' A pending wait line is cut off before the new message is added.
         If iWaitLength > 0 Then
-            sText = Left(sText, Len(sText) - iWaitLength)
+            sText = Strings.Left(sText, Len(sText) - iWaitLength)
             iWaitLength = 0
         End If
         If bwait = "X" Then

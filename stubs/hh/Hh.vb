@@ -23,7 +23,7 @@ Module Hh
             "Topic: " & sTopic
 
         Dim frm As New Form With {.Text = "Help: " & sTopic, .Width = 520, .Height = 200}
-        frm.Controls.Add(New TextBox With {.Multiline = True, .ReadOnly = True, .Dock = DockStyle.Fill, .Text = sText})
+        frm.Controls.Add(New Label With {.Dock = DockStyle.Fill, .Text = sText})
         Application.Run(frm)
     End Sub
 

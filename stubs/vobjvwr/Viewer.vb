@@ -34,7 +34,7 @@ Module Viewer
         End If
 
         Dim frm As New Form With {.Text = "VOBJ Viewer (stand-in)", .Width = 520, .Height = 300}
-        frm.Controls.Add(New TextBox With {.Multiline = True, .ReadOnly = True, .Dock = DockStyle.Fill, .Text = sText})
+        frm.Controls.Add(New Label With {.Dock = DockStyle.Fill, .Text = sText})
         Application.Run(frm)
     End Sub
 
