@@ -306,7 +306,7 @@ Namespace VOBJTool
                             End If
 
                         Case "RO" 'Contained Within an Existing Directory
-                            If Not My.Computer.FileSystem.DirectoryExists(My.Computer.FileSystem.GetParentPath(sText)) Then
+                            If Not My.Computer.FileSystem.DirectoryExists(System.IO.Path.GetDirectoryName(sText)) Then
                                 ValueCheck = False
                             Else
                                 ValueCheck = True
@@ -447,7 +447,7 @@ Namespace VOBJTool
             Dim hll As ProcessStartInfo
 
             hll = New ProcessStartInfo
-            hll.FileName = Chr(34) & "hh" & Chr(34)
+            hll.FileName = "hh"
 
             hll.Arguments = Chr(34) & "mk:@MSITStore:" & ProgSettings.sHelpPath & "::/" & sTopic & Chr(34)
 
@@ -508,7 +508,7 @@ Namespace VOBJTool
             Dim air As ProcessStartInfo
 
             air = New ProcessStartInfo
-            air.FileName = Chr(34) & sTempPath & Chr(34)
+            air.FileName = sTempPath
 
             air.Arguments = Chr(34) & sMeshFile & Chr(34) & " " & Chr(34) & "f" & Chr(34)
 
