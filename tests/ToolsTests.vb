@@ -1,5 +1,6 @@
 Option Compare Text
 Imports System.Linq
+Imports System.Reflection
 Imports VOBJTool
 
 ''' <summary>
@@ -17,40 +18,28 @@ Public Class ToolsTests
         Return sDir
     End Function
 
-    'what extratoolsprocessingstart does for a *2VOBJ tool, with the form's default values
-    Private Function ToVobj(ByVal sTool As String, ByVal sIn As String, ByVal sOut As String, Optional ByVal oTool As CTool = Nothing) As Converter
-        If oTool Is Nothing Then oTool = New CTool
-        Dim oConverter As New Converter
-        oConverter.Precision = oTool.Precision
-        oConverter.In3 = sIn
-        oConverter.Out3 = sOut
-        oConverter.NewColPerObj = oTool.NewColPerObj
-        oConverter.NewFilePerObj = oTool.NewFilePerObj
-        oConverter.PreserveCmts = oTool.PreserveCmts
-        oConverter.AutoScale = oTool.AutoScale
-        oConverter.CenterObject = oTool.CenterObject
-        oConverter.ScaleFactor = CDbl(oTool.ScaleFactor)
-        oConverter.OffX = CLng(oTool.ShiftX)
-        oConverter.OffY = CLng(oTool.ShiftY)
-        oConverter.OffZ = CLng(oTool.ShiftZ)
-        oConverter.DefColB = oTool.DefColB
-        oConverter.DefColG = oTool.DefColG
-        oConverter.DefColR = oTool.DefColR
-        oConverter.Shadow = oTool.Shadow
-        oConverter.Alpha = oTool.Alpha
-        oConverter.Convert(Left(sTool, Len(sTool) - 5))
-        Return oConverter
-    End Function
+    Private Shared ReadOnly oForms As Object = GetType(frmTools).Assembly.GetType("My.MyProject").GetProperty("Forms", BindingFlags.NonPublic Or BindingFlags.Static).GetValue(Nothing)
 
-    'what extratoolsprocessingstart does for a VOBJ2* tool
-    Private Function FromVobj(ByVal sTool As String, ByVal sIn As String, ByVal sOut As String) As VOBJ2Other
-        Dim oExport As New VOBJ2Other
-        Dim oV As New ClsVOBJ
-        oV.Precision = -1
-        oV.LoadObjectFromFile(sIn)
-        oV.PolyCalc()
-        oExport.Generate(oV, Right(sTool, Len(sTool) - 5), sOut)
-        Return oExport
+    ''' <summary>
+    ''' Runs a tool as its Go button does: the Tools window's default instance holds the input,
+    ''' output and options (set by oSetup), then frmProcessing runs task "tools". Returns the log.
+    ''' </summary>
+    Private Function RunTool(ByVal sTool As String, ByVal sIn As String, ByVal sOut As String, Optional ByVal oSetup As Action(Of frmTools) = Nothing) As String
+        Dim ft As frmTools = oForms.frmTools
+        ft.InUseFile.Checked = True
+        ft.In1.Text = sIn
+        ft.Out.Text = sOut
+        If oSetup IsNot Nothing Then oSetup(ft)
+        ProgSettings.sSelTool = sTool
+        Interfaces.sTask = "tools"
+        Dim fp As frmProcessing = oForms.frmProcessing
+        fp.Show()
+        fp.frmActivated()
+        Dim sLog As String = fp.Controls.OfType(Of WebBrowser)().First().Text
+        fp.Close()
+        fp.Dispose()
+        ft.Dispose()
+        Return sLog
     End Function
 
     'the lines of a written file that start with the keyword, comments kept
@@ -75,15 +64,201 @@ Public Class ToolsTests
                                             End Function).ToArray()
     End Function
 
+    'a copy of a data file, or a new file of the given text, in a fresh folder
+    Private Function Input(ByVal sName As String, Optional ByVal sText As String = Nothing) As String
+        Dim sFile As String = Path.Combine(TempDir(), sName)
+        If sText Is Nothing Then File.Copy(Path.Combine(DataDir, sName), sFile) Else File.WriteAllText(sFile, sText)
+        Return sFile
+    End Function
+
+    Private Function OutFor(ByVal sIn As String) As String
+        Return Path.ChangeExtension(sIn, ".vobj")
+    End Function
+
+    <Fact>
+    Public Sub Obj2VobjTakesPointsFacesAndMaterialColour()
+        Dim sIn As String = Input("quad.obj")
+        File.Copy(Path.Combine(DataDir, "quad.mtl"), Path.Combine(Path.GetDirectoryName(sIn), "quad.mtl"))
+        RunTool("OBJ2VOBJ", sIn, OutFor(sIn))
+        Assert.Equal({"0,0,0", "100,0,0", "100,100,0", "0,100,0"}, Points(OutFor(sIn)))
+        Assert.Equal({"0,1,2,3 255,0,0 255"}, Faces(OutFor(sIn)))
+    End Sub
+
+    <Fact>
+    Public Sub Rwx2VobjTakesPointsFacesAndColour()
+        Dim sIn As String = Input("quad.rwx")
+        RunTool("RWX2VOBJ", sIn, OutFor(sIn))
+        Assert.Equal({"0,0,0", "100,0,0", "100,100,0", "0,100,0"}, Points(OutFor(sIn)))
+        Assert.Equal({"0,1,2,3 255,0,0 255"}, Faces(OutFor(sIn)))
+    End Sub
+
+    <Fact>
+    Public Sub Wrl2VobjTakesPointsFacesAndColour()
+        Dim sIn As String = Input("quad.wrl")
+        RunTool("WRL2VOBJ", sIn, OutFor(sIn))
+        Assert.Equal({"0,0,0", "100,0,0", "100,100,0", "0,100,0"}, Points(OutFor(sIn)))
+        Assert.Equal({"0,1,2,3 255,0,0 255"}, Faces(OutFor(sIn)))
+    End Sub
+
+    <Fact>
+    Public Sub Plg2VobjTakesBothObjectsWithSurfaceColours()
+        Dim sIn As String = Input("two.plg")
+        RunTool("PLG2VOBJ", sIn, OutFor(sIn))
+        Assert.Equal({"0,0,0", "100,0,0", "100,100,0", "0,100,0", "0,0,50", "100,0,50", "0,100,50"}, Points(OutFor(sIn)))
+        ' 0x1FF is hue 1 (red) at brightness 255, decimal 255 is grey (hue 0) at 255
+        Assert.Equal({"0,1,2,3 255,0,0 255", "4,5,6,4 255,255,255 255"}, Faces(OutFor(sIn)))
+    End Sub
+
+    <Fact>
+    Public Sub Gvo2VobjTakesPointsAndTriangle()
+        Dim sIn As String = Input("tri.gvo")
+        RunTool("GVO2VOBJ", sIn, OutFor(sIn))
+        Assert.Equal({"0,0,0", "100,0,0", "0,100,0"}, Points(OutFor(sIn)))
+        Assert.Equal({"0,1,2,0 200,200,240 255"}, Faces(OutFor(sIn)))
+    End Sub
+
+    <Fact>
+    Public Sub Asc2VobjTakesPointsAndFace()
+        Dim sIn As String = Input("tri.asc")
+        RunTool("ASC2VOBJ", sIn, OutFor(sIn))
+        Assert.Equal({"0,0,0", "100,0,0", "0,100,0"}, Points(OutFor(sIn)))
+        Assert.Equal({"0,1,2,0 200,200,240 255"}, Faces(OutFor(sIn)))
+    End Sub
+
+    <Fact>
+    Public Sub Raw2VobjTakesPointsOnceAndAlternatesColours()
+        Dim sIn As String = Input("tri.raw")
+        RunTool("RAW2VOBJ", sIn, OutFor(sIn))
+        Assert.Equal({"0,0,0", "100,0,0", "0,100,0", "100,100,0"}, Points(OutFor(sIn)))
+        Assert.Equal({"0,1,2,0 200,200,240 255", "0,1,3,2 180,190,220 255"}, Faces(OutFor(sIn)))
+    End Sub
+
+    <Fact>
+    Public Sub Txt2VobjMakesNineQuadsOfTheRectanglesFile()
+        Dim sIn As String = Input("patch_nodes.txt")
+        File.Copy(Path.Combine(DataDir, "patch_rectangles.txt"), Path.Combine(Path.GetDirectoryName(sIn), "patch_rectangles.txt"))
+        RunTool("TXT2VOBJ", sIn, OutFor(sIn))
+        Dim aPts() As String = Points(OutFor(sIn))
+        Assert.Equal(16, aPts.Length)
+        Assert.Equal("300,300,0", aPts(15))
+        Dim aFaces() As String = Faces(OutFor(sIn))
+        Assert.Equal(9, aFaces.Length)
+        Assert.Equal("12,13,9,8 200,200,240 255", aFaces(0))
+    End Sub
+
+    <Fact>
+    Public Sub Off2VobjTakesPointsFaceAndFaceColour()
+        Dim sIn As String = Input("quad.off")
+        RunTool("OFF2VOBJ", sIn, OutFor(sIn))
+        Assert.Equal({"0,0,0", "500,0,0", "500,500,0", "0,500,0"}, Points(OutFor(sIn)))
+        Assert.Equal({"0,1,2,3 255,0,0 255"}, Faces(OutFor(sIn)))
+    End Sub
+
+    <Fact>
+    Public Sub Vobj2RwxWritesVerticesQuadsAndColour()
+        Dim sOut As String = Path.Combine(TempDir(), "quad.rwx")
+        RunTool("VOBJ2RWX", Path.Combine(DataDir, "quad.vobj"), sOut)
+        Assert.Equal({"0 0 0", "100 0 0", "100 100 0", "0 100 0"}, Lines(sOut, "Vertex"))
+        Assert.Equal({"1 2 3 4"}, Lines(sOut, "Quad"))
+        Assert.Equal({"1 0 0"}, Lines(sOut, "Color"))
+    End Sub
+
     <Fact>
     Public Sub Vobj2ObjWritesObjAndMtl()
         Dim sDir As String = TempDir()
         Dim sOut As String = Path.Combine(sDir, "quad.obj")
-        Dim oExport As VOBJ2Other = FromVobj("VOBJ2OBJ", Path.Combine(DataDir, "quad.vobj"), sOut)
+        RunTool("VOBJ2OBJ", Path.Combine(DataDir, "quad.vobj"), sOut)
         Assert.Equal({"0 0 0", "100 0 0", "100 100 0", "0 100 0"}, Lines(sOut, "v"))
         Assert.Equal({"1 2 3 4"}, Lines(sOut, "f"))
         Assert.Equal({"quad.mtl"}, Lines(sOut, "mtllib"))
         Assert.Equal({"1 0 0"}, Lines(Path.Combine(sDir, "quad.mtl"), "Kd"))
+    End Sub
+
+    <Fact>
+    Public Sub CommentsAreKeptOnlyWithInclCmt()
+        Dim sText As String = "# corner" & vbLf & "v 0 0 0" & vbLf & "v 100 0 0 # right" & vbLf & "v 0 100 0" & vbLf & "# face" & vbLf & "f 1 2 3" & vbLf
+        Dim sIn As String = Input("cmt.obj", sText)
+        RunTool("OBJ2VOBJ", sIn, OutFor(sIn), Sub(ft) ft.InclCmtOn.Checked = True)
+        Assert.Contains("right", Lines(OutFor(sIn), "Data")(1))
+        Assert.Contains("face", Lines(OutFor(sIn), "Poly")(0))
+        sIn = Input("cmt.obj", sText)
+        RunTool("OBJ2VOBJ", sIn, OutFor(sIn), Sub(ft) ft.InclCmtOff.Checked = True)
+        Assert.DoesNotContain(";", File.ReadAllText(OutFor(sIn)))
+    End Sub
+
+    <Fact>
+    Public Sub SplitWritesOneFilePerObjectWithItsOwnIndices()
+        Dim sIn As String = Input("two.plg")
+        Dim sDir As String = Path.GetDirectoryName(sIn)
+        RunTool("PLG2VOBJ", sIn, OutFor(sIn), Sub(ft) ft.SplitOn.Checked = True)
+        Assert.False(File.Exists(OutFor(sIn)))
+        Assert.Equal({"0,0,0", "100,0,0", "100,100,0", "0,100,0"}, Points(Path.Combine(sDir, "two-quad.vobj")))
+        Assert.Equal({"0,1,2,3 255,0,0 255"}, Faces(Path.Combine(sDir, "two-quad.vobj")))
+        Assert.Equal({"0,0,50", "100,0,50", "0,100,50"}, Points(Path.Combine(sDir, "two-tri.vobj")))
+        Assert.Equal({"0,1,2,0 255,255,255 255"}, Faces(Path.Combine(sDir, "two-tri.vobj")))
+    End Sub
+
+    <Fact>
+    Public Sub ObjMaterialsGiveFaceColourAndAlpha()
+        Dim sIn As String = Input("mat.obj", "mtllib Mat.mtl" & vbLf & "v 0 0 0" & vbLf & "v 100 0 0" & vbLf & "v 100 100 0" & vbLf & "v 0 100 0" & vbLf &
+                                  "usemtl red" & vbLf & "f 1 2 3" & vbLf & "usemtl blue" & vbLf & "f 1 3 4" & vbLf & "usemtl none" & vbLf & "f 2 3 4" & vbLf)
+        File.WriteAllText(Path.Combine(Path.GetDirectoryName(sIn), "mat.mtl"), "newmtl red" & vbLf & "Kd 1 0 0" & vbLf & "d 1" & vbLf & "newmtl blue" & vbLf & "Kd 0 0 1" & vbLf & "d 0.5" & vbLf)
+        RunTool("OBJ2VOBJ", sIn, OutFor(sIn))
+        ' an unknown material keeps the colour before it
+        Assert.Equal({"0,1,2,0 255,0,0 255", "0,2,3,0 0,0,255 128", "1,2,3,1 0,0,255 128"}, Faces(OutFor(sIn)))
+    End Sub
+
+    <Fact>
+    Public Sub FacesOverFourPointsAreTriangulated()
+        Dim sIn As String = Input("pent.plg", "pent 5 1" & vbLf & "0 0 0" & vbLf & "100 0 0" & vbLf & "130 90 0" & vbLf & "50 150 0" & vbLf & "-30 90 0" & vbLf & "0x1FF 5 0 1 2 3 4" & vbLf)
+        RunTool("PLG2VOBJ", sIn, OutFor(sIn))
+        Dim aFaces() As String = Faces(OutFor(sIn))
+        Assert.Equal(3, aFaces.Length)
+        For Each sFace As String In aFaces
+            Dim a() As String = sFace.Split(" "c)(0).Split(","c)
+            Assert.Equal(a(0), a(3))
+            Assert.Equal(3, a.Take(3).Distinct().Count())
+            Assert.True(a.All(Function(p) CInt(p) >= 0 And CInt(p) <= 4))
+            Assert.EndsWith("255,0,0 255", sFace)
+        Next
+        Assert.Equal(5, aFaces.SelectMany(Function(f) f.Split(" "c)(0).Split(","c)).Distinct().Count())
+    End Sub
+
+    <Fact>
+    Public Sub ToolsWindowScaleFactorAndCenterReachTheOutput()
+        Dim sIn As String = Input("quad.rwx")
+        RunTool("RWX2VOBJ", sIn, OutFor(sIn), Sub(ft)
+                                                  ft.ScaleFactor.Text = "0.5"
+                                                  ft.CenterObjOn.Checked = True
+                                              End Sub)
+        ' centred first, then scaled once
+        Assert.Equal({"-25,-25,0", "25,-25,0", "25,25,0", "-25,25,0"}, Points(OutFor(sIn)))
+    End Sub
+
+    <Fact>
+    Public Sub FolderModeConvertsEveryFileOfTheToolsExtension()
+        Dim sDir As String = Path.GetDirectoryName(Input("two.plg"))
+        File.Copy(Path.Combine(DataDir, "two.plg"), Path.Combine(sDir, "copy.plg"))
+        File.Copy(Path.Combine(DataDir, "quad.rwx"), Path.Combine(sDir, "quad.rwx"))
+        Dim sOut As String = TempDir()
+        RunTool("PLG2VOBJ", sDir, sOut, Sub(ft)
+                                            ft.InUseFolder.Checked = True
+                                            ft.OpenFileDialog1.DefaultExt = "plg"
+                                            ft.SaveFileDialog1.DefaultExt = "vobj"
+                                        End Sub)
+        Assert.Equal({"copy.vobj", "two.vobj"}, Directory.GetFiles(sOut).Select(Function(f) Path.GetFileName(f)).OrderBy(Function(f) f).ToArray())
+        Assert.Equal(7, Points(Path.Combine(sOut, "copy.vobj")).Length)
+    End Sub
+
+    <Fact>
+    Public Sub UnusableInputGivesItsMessageInsteadOfOutput()
+        Dim sIn As String = Input("none.plg", "this is no object" & vbLf)
+        Assert.Contains("No Render386 object found", RunTool("PLG2VOBJ", sIn, OutFor(sIn)))
+        Assert.False(File.Exists(OutFor(sIn)))
+        ' a vertex before any ModelBegin has no object to go to
+        sIn = Input("bad.rwx", "Vertex 0 0 0" & vbLf & "ModelBegin" & vbLf)
+        Assert.Contains("Conversion failed", RunTool("RWX2VOBJ", sIn, OutFor(sIn)))
+        Assert.False(File.Exists(OutFor(sIn)))
     End Sub
 
 End Class
