@@ -74,25 +74,24 @@ Public Class frmSettings
             lbl = New Label
             lbl.Name = "lbl" & sKey
             lbl.Text = aProgSettings(2, f)
+            lbl.UseMnemonic = False
             lbl.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, FontStyle.Bold)
             lbl.TextAlign = ContentAlignment.MiddleLeft
-            lbl.SetBounds(10, y, 330, 25)
+            lbl.SetBounds(10, y, 370, 25)
             grpSettings.Controls.Add(lbl)
             ToolTipAndEvents(lbl, aProgSettings(6, f))
             Select Case aProgSettings(5, f)
                 Case "yesno"
                     pnl = New Panel
-                    pnl.SetBounds(345, y, 80, 25)
+                    pnl.SetBounds(385, y, 80, 25)
                     optOn = New RadioBtn
                     optOff = New RadioBtn
                     optOn.Name = sKey & "On"
                     optOn.Text = "On"
                     optOn.SetBounds(0, 0, 39, 25)
-                    optOn.FlatAppearance.CheckedBackColor = Color.FromArgb(0, 192, 0)
                     optOff.Name = sKey & "Off"
                     optOff.Text = "Off"
                     optOff.SetBounds(40, 0, 39, 25)
-                    optOff.FlatAppearance.CheckedBackColor = Color.Red
                     For Each opt As RadioBtn In New RadioBtn() {optOn, optOff}
                         opt.Appearance = Appearance.Button
                         opt.FlatStyle = FlatStyle.Flat
@@ -100,6 +99,7 @@ Public Class frmSettings
                         opt.TextAlign = ContentAlignment.MiddleCenter
                         opt.Cursor = Cursors.Hand
                         pnl.Controls.Add(opt)
+                        AddHandler opt.CheckedChanged, AddressOf Switch_CheckedChanged
                     Next
                     optOn.Checked = (aProgSettings(3, f) = "1")
                     optOff.Checked = Not optOn.Checked
@@ -108,7 +108,7 @@ Public Class frmSettings
                     cbo = New ComboBox
                     cbo.Name = sKey
                     cbo.DropDownStyle = ComboBoxStyle.DropDownList
-                    cbo.SetBounds(345, y + 2, 120, 21)
+                    cbo.SetBounds(385, y + 2, 120, 21)
                     ' The list index is the value, less one for "prec", where -1 means no rounding
                     ' and 0 to 6 the decimals kept.
                     If aProgSettings(5, f) = "prec" Then
@@ -132,7 +132,7 @@ Public Class frmSettings
                 btnRowHelp.Text = "?"
                 btnRowHelp.Tag = aProgSettings(7, f)
                 btnRowHelp.Cursor = Cursors.Hand
-                btnRowHelp.SetBounds(490, y, 28, 25)
+                btnRowHelp.SetBounds(520, y, 28, 25)
                 grpSettings.Controls.Add(btnRowHelp)
                 AddHandler btnRowHelp.Click, AddressOf btnRowHelp_Click
             End If
@@ -184,6 +184,18 @@ Public Class frmSettings
         iprecision = CInt(GetProgramSetting("iprecision"))
         iOutExists = CInt(GetProgramSetting("ioutexists"))
         Me.Close()
+    End Sub
+    ''' <summary>
+    ''' Colours a switch as frmTools.SetSwitch does: checked On green, checked Off dark red.
+    ''' </summary>
+    Private Sub Switch_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+        If sender.Checked Then
+            sender.BackColor = IIf(sender.Text = "On", Color.LimeGreen, Color.DarkRed)
+            sender.ForeColor = Color.White
+        Else
+            sender.BackColor = Color.Empty
+            sender.ForeColor = Color.Black
+        End If
     End Sub
     Private Sub btnRowHelp_Click(ByVal sender As Object, ByVal e As System.EventArgs)
         LaunchHelp(sender.Tag)
