@@ -17,6 +17,8 @@ Public Class frmSettings
         AddFormControls()
         AddSettingRows()
         PositionFormControls()
+        Me.Top = MainFormTopPosition
+        Me.Left = MainFormLeftPosition
     End Sub
     Private Sub AddFormControls()
         btnClose = New GButton
