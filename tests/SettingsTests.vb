@@ -8,9 +8,13 @@ Imports System.Windows.Forms
 ''' </summary>
 Public Class SettingsTests
 
-    ''' <summary>The default form instance the program itself uses (frmMain, frmProcessing).</summary>
+    ''' <summary>
+    ''' A new default instance of a form the program itself uses (frmMain, frmProcessing); one left
+    ''' by an earlier test is disposed first, so the new one starts from the designer values.
+    ''' </summary>
     Private Shared Function DefaultForm(ByVal sName As String) As Object
         Dim oForms As Object = GetType(frmMain).Assembly.GetType("My.MyProject").GetProperty("Forms", BindingFlags.NonPublic Or BindingFlags.Static).GetValue(Nothing)
+        oForms.GetType().GetProperty(sName).GetValue(oForms).Dispose()
         Return oForms.GetType().GetProperty(sName).GetValue(oForms)
     End Function
 
