@@ -337,22 +337,22 @@ Public Class frmObjGen
         oObjGenCls.inp_amp = Inp9.Text
 
     End Sub
-    Private Sub ColorSchema1_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub ColorSchema1_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ColorSchema1.Click, ColorSchema1.CheckedChanged
         If ColorSchema1.Checked = True Then
             SetSwitch(ColorSchema1, ColorSchema2, ColorSchema3, ColorSchema4, 1)
         End If
     End Sub
-    Private Sub ColorSchema2_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub ColorSchema2_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ColorSchema2.Click, ColorSchema2.CheckedChanged
         If ColorSchema2.Checked = True Then
             SetSwitch(ColorSchema1, ColorSchema2, ColorSchema3, ColorSchema4, 2)
         End If
     End Sub
-    Private Sub ColorSchema3_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub ColorSchema3_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ColorSchema3.Click, ColorSchema3.CheckedChanged
         If ColorSchema3.Checked = True Then
             SetSwitch(ColorSchema1, ColorSchema2, ColorSchema3, ColorSchema4, 3)
         End If
     End Sub
-    Private Sub ColorSchema4_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub ColorSchema4_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ColorSchema4.Click, ColorSchema4.CheckedChanged
         If ColorSchema4.Checked = True Then
             SetSwitch(ColorSchema1, ColorSchema2, ColorSchema3, ColorSchema4, 4)
         End If
@@ -715,7 +715,7 @@ Public Class frmObjGen
         End If
 
     End Sub
-    Private Sub Out_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Out_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Out.TextChanged
         ToolTipAndEvents(Out, Out.Text)
     End Sub
     Private Sub grpHeader_Paint(ByVal sender As System.Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles grpHeader.Paint
