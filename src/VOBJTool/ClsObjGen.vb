@@ -359,8 +359,8 @@ Public Class ClsObjGen
             aDta(0, b1) = aDta(0, i)
             aDta(1, b1) = aDta(1, i)
 
-            ' Negating z reflects the point through the equator plane.
-            aDta(2, b1) = aDta(2, i) * -1
+            ' Negating z (without its offset) reflects the point through the equator plane.
+            aDta(2, b1) = (aDta(2, i) + ioffz) * -1 - ioffz
 
             If (iCschema = 1) Or (iCschema = 4) Then
                 ' Steps the rotating colour back once per ring, so the lower half repeats the
@@ -835,15 +835,15 @@ Public Class ClsObjGen
                         If (x = 0 Or x = inp_segma) Then
                             aCSZ(x, y, z) = iCnt
                             iCnt = iCnt + 1
-                            sPoints = sPoints & "Data " & yC & "," & zC & "," & zr & vbCrLf
+                            sPoints = sPoints & "Data " & yC + ioffx & "," & zC + ioffy & "," & zr + ioffz & vbCrLf
                         ElseIf (y = 0 Or y = inp_segma) Then
                             aCSZ(x, y, z) = iCnt
                             iCnt = iCnt + 1
-                            sPoints = sPoints & "Data " & yC & "," & zC & "," & zr & vbCrLf
+                            sPoints = sPoints & "Data " & yC + ioffx & "," & zC + ioffy & "," & zr + ioffz & vbCrLf
                         ElseIf (z = 0 Or z = inp_segma) Then
                             aCSZ(x, y, z) = iCnt
                             iCnt = iCnt + 1
-                            sPoints = sPoints & "Data " & yC & "," & zC & "," & zr & vbCrLf
+                            sPoints = sPoints & "Data " & yC + ioffx & "," & zC + ioffy & "," & zr + ioffz & vbCrLf
                         Else
                             aCSZ(x, y, z) = -1
                         End If
@@ -1571,8 +1571,8 @@ Public Class ClsObjGen
     ''' </summary>
     Private Sub GenerateCog()
         gbObjToolRunning = True
-        Dim j, subSegs, NoAlpha, NoShade, iCnt, bCnt, cCnt, coloramt, YClrCnt, XClrCnt As Integer
-        Dim h, RadA, gradwidth, iAmp As Double
+        Dim subSegs, NoAlpha, NoShade, iCnt, bCnt, cCnt, coloramt, YClrCnt, XClrCnt As Integer
+        Dim j, h, RadA, gradwidth, iAmp As Double
         Dim sRes, RegularShapeDataPoints, RegularShapePolyGons, RegularShapeHead As String
 
         NoShade = ishadow
@@ -1703,7 +1703,7 @@ Public Class ClsObjGen
                 heightm = Math.Round(height / 2, 0) * -1
                 heighth = Math.Round(heightd / 2, 0)
                 heighthm = Math.Round(heightd / 2, 0) * -1
-                Parallelohedrontotaldata = 218
+                Parallelohedrontotaldata = 18
                 Parallelohedrontotalsurfaces = 20
                 totalcolors = 4
         End Select

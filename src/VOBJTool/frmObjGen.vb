@@ -366,6 +366,7 @@ Public Class frmObjGen
         Dim ix, iix, i, setindex As Integer
         Dim createarray() As String = {"x", "a"}
         Dim Inp1AsTextbox As Windows.Forms.TextBox
+        Formloaded = False
         SelObj.Rows.Clear()
         For i = 0 To 13
             ' Each aObjGrid entry is "key|display name|...". The key, trimmed and lowercased, goes
@@ -586,9 +587,10 @@ Public Class frmObjGen
         If Out.Text <> "" And InStr(1, Out.Text, "\", CompareMethod.Text) <= 0 Then
             Out.Text = Directory.GetCurrentDirectory & "\" & Out.Text
         End If
-        ' Every object key needs an embedded bitmap named "VOBJTool.top_" plus the key plus
-        ' ".bmp". GetManifestResourceStream returns Nothing for a missing name.
-        ikeyname = "VOBJTool.top_" & sObj & ".bmp"
+        ' Every object key needs an embedded bitmap named "VOBJTool.top_" plus the key as the
+        ' grid entry writes it (sObj is lowercased) plus ".bmp". GetManifestResourceStream
+        ' matches the case and returns Nothing for a missing name.
+        ikeyname = "VOBJTool.top_" & Trim(values(0)) & ".bmp"
         assemblyResources = System.Reflection.Assembly.GetExecutingAssembly()
         Dim s As IO.Stream = assemblyResources.GetManifestResourceStream(ikeyname)
         TopPic.Image = System.Drawing.Image.FromStream(s)
@@ -653,7 +655,8 @@ Public Class frmObjGen
     ''' selection used by Go, Preview and Activated.
     ''' </summary>
     Private Sub SelObj_SelectionChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles SelObj.SelectionChanged
-        If Formloaded = True Then
+        ' Mono also raises SelectionChanged while the form disposes the grid.
+        If Formloaded = True And Not Disposing Then
             SelObj.Rows.Item(SelObj.CurrentRow.Index).Selected = True
             sSelObj = SelObj.Item(0, SelObj.CurrentRow.Index).Value
             valSelObj.Text = SelObj.Item(1, SelObj.CurrentRow.Index).Value
