@@ -366,6 +366,8 @@ Public Class frmObjGen
         Dim ix, iix, i, setindex As Integer
         Dim createarray() As String = {"x", "a"}
         Dim Inp1AsTextbox As Windows.Forms.TextBox
+        ' The page handlers stay off while the list is refilled: Mono raises SelectionChanged for a
+        ' new row before it holds its values.
         Formloaded = False
         SelObj.Rows.Clear()
         For i = 0 To 13
