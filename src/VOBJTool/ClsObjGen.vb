@@ -63,7 +63,7 @@ Public Class ClsObjGen
     ''' call return without doing anything.
     ''' </summary>
     Private gbObjToolRunning As Boolean = False
-    Private PI As Double = 3.1415626
+    Private PI As Double = Math.PI
     Private sHd As String = ""
 
     ''' <summary>

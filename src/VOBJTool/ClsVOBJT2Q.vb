@@ -8,7 +8,7 @@ Public Class ClsVOBJT2Q
 
     End Sub
 
-    Private PI = 3.1415626
+    Private PI = Math.PI
 
     'Clase que Maneja la informaicon del VOBJECT
     Private oV

@@ -26,7 +26,7 @@ Public Module ProgSettings
     Public sTSysObjCustom As String
     Public Const iSysNumObjsGen = 14
     Public Const iSysNumTools = 8 'the number of Tools to process
-    Public Const PI = 3.1415626
+    Public Const PI = Math.PI
     '===
     Public iOutExists As Integer 'what do you want the program to do, if an output file already exists?
     Public iprecision As Integer = -1
