@@ -337,22 +337,22 @@ Public Class frmObjGen
         oObjGenCls.inp_amp = Inp9.Text
 
     End Sub
-    Private Sub ColorSchema1_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub ColorSchema1_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ColorSchema1.Click, ColorSchema1.CheckedChanged
         If ColorSchema1.Checked = True Then
             SetSwitch(ColorSchema1, ColorSchema2, ColorSchema3, ColorSchema4, 1)
         End If
     End Sub
-    Private Sub ColorSchema2_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub ColorSchema2_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ColorSchema2.Click, ColorSchema2.CheckedChanged
         If ColorSchema2.Checked = True Then
             SetSwitch(ColorSchema1, ColorSchema2, ColorSchema3, ColorSchema4, 2)
         End If
     End Sub
-    Private Sub ColorSchema3_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub ColorSchema3_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ColorSchema3.Click, ColorSchema3.CheckedChanged
         If ColorSchema3.Checked = True Then
             SetSwitch(ColorSchema1, ColorSchema2, ColorSchema3, ColorSchema4, 3)
         End If
     End Sub
-    Private Sub ColorSchema4_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub ColorSchema4_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ColorSchema4.Click, ColorSchema4.CheckedChanged
         If ColorSchema4.Checked = True Then
             SetSwitch(ColorSchema1, ColorSchema2, ColorSchema3, ColorSchema4, 4)
         End If
@@ -366,6 +366,9 @@ Public Class frmObjGen
         Dim ix, iix, i, setindex As Integer
         Dim createarray() As String = {"x", "a"}
         Dim Inp1AsTextbox As Windows.Forms.TextBox
+        ' The page handlers stay off while the list is refilled: Mono raises SelectionChanged for a
+        ' new row before it holds its values.
+        Formloaded = False
         SelObj.Rows.Clear()
         For i = 0 To 13
             ' Each aObjGrid entry is "key|display name|...". The key, trimmed and lowercased, goes
@@ -586,9 +589,10 @@ Public Class frmObjGen
         If Out.Text <> "" And InStr(1, Out.Text, "\", CompareMethod.Text) <= 0 Then
             Out.Text = Directory.GetCurrentDirectory & "\" & Out.Text
         End If
-        ' Every object key needs an embedded bitmap named "VOBJTool.top_" plus the key plus
-        ' ".bmp". GetManifestResourceStream returns Nothing for a missing name.
-        ikeyname = "VOBJTool.top_" & sObj & ".bmp"
+        ' Every object key needs an embedded bitmap named "VOBJTool.top_" plus the key as the
+        ' grid entry writes it (sObj is lowercased) plus ".bmp". GetManifestResourceStream
+        ' matches the case and returns Nothing for a missing name.
+        ikeyname = "VOBJTool.top_" & Trim(values(0)) & ".bmp"
         assemblyResources = System.Reflection.Assembly.GetExecutingAssembly()
         Dim s As IO.Stream = assemblyResources.GetManifestResourceStream(ikeyname)
         TopPic.Image = System.Drawing.Image.FromStream(s)
@@ -653,7 +657,8 @@ Public Class frmObjGen
     ''' selection used by Go, Preview and Activated.
     ''' </summary>
     Private Sub SelObj_SelectionChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles SelObj.SelectionChanged
-        If Formloaded = True Then
+        ' Mono also raises SelectionChanged while the form disposes the grid.
+        If Formloaded = True And Not Disposing Then
             SelObj.Rows.Item(SelObj.CurrentRow.Index).Selected = True
             sSelObj = SelObj.Item(0, SelObj.CurrentRow.Index).Value
             valSelObj.Text = SelObj.Item(1, SelObj.CurrentRow.Index).Value
@@ -715,7 +720,7 @@ Public Class frmObjGen
         End If
 
     End Sub
-    Private Sub Out_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Out_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Out.TextChanged
         ToolTipAndEvents(Out, Out.Text)
     End Sub
     Private Sub grpHeader_Paint(ByVal sender As System.Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles grpHeader.Paint
