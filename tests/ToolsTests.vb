@@ -4,9 +4,9 @@ Imports System.Reflection
 Imports VOBJTool
 
 ''' <summary>
-''' The Tools window's converters, run as frmProcessing.extratoolsprocessingstart runs them:
-''' Converter.Convert with the reader's format name, or ClsVOBJ + VOBJ2Other.Generate. Inputs are
-''' the small hand-made files of tests/data/tools.
+''' The Tools window's eleven tools, run from the window's fields through frmProcessing (task
+''' "tools": Converter.Convert with the reader's format name, or ClsVOBJ + VOBJ2Other.Generate),
+''' then the reader rules they rest on. Inputs are the small hand-made files of tests/data/tools.
 ''' </summary>
 Public Class ToolsTests
 
