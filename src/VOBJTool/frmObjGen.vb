@@ -589,10 +589,9 @@ Public Class frmObjGen
         If Out.Text <> "" And InStr(1, Out.Text, "\", CompareMethod.Text) <= 0 Then
             Out.Text = Directory.GetCurrentDirectory & "\" & Out.Text
         End If
-        ' Every object key needs an embedded bitmap named "VOBJTool.top_" plus the key as the
-        ' grid entry writes it (sObj is lowercased) plus ".bmp". GetManifestResourceStream
-        ' matches the case and returns Nothing for a missing name.
-        ikeyname = "VOBJTool.top_" & Trim(values(0)) & ".bmp"
+        ' Every object key needs an embedded bitmap named "VOBJTool.top_" plus the key plus
+        ' ".bmp". GetManifestResourceStream returns Nothing for a missing name.
+        ikeyname = "VOBJTool.top_" & sObj & ".bmp"
         assemblyResources = System.Reflection.Assembly.GetExecutingAssembly()
         Dim s As IO.Stream = assemblyResources.GetManifestResourceStream(ikeyname)
         TopPic.Image = System.Drawing.Image.FromStream(s)

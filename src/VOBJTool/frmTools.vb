@@ -510,7 +510,8 @@ Public Class frmTools
     ''' </summary>
     Private Sub SelTool_SelectionChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SelTool.SelectionChanged
         ' The below line solves the problem of the correct setting not getting reset
-        If Formloaded = True Then
+        ' Mono also raises SelectionChanged while the form disposes the grid.
+        If Formloaded = True And Not Disposing Then
             SelTool.Rows(SelTool.CurrentRow.Index).Selected = True
             sSelTool = SelTool(0, SelTool.CurrentRow.Index).Value
             lblTitle.Text = SelTool(1, SelTool.CurrentRow.Index).Value
