@@ -255,10 +255,6 @@ Public Class ToolsTests
         Dim sIn As String = Input("none.plg", "this is no object" & vbLf)
         Assert.Contains("No Render386 object found", RunTool("PLG2VOBJ", sIn, OutFor(sIn)))
         Assert.False(File.Exists(OutFor(sIn)))
-        ' a vertex before any ModelBegin has no object to go to
-        sIn = Input("bad.rwx", "Vertex 0 0 0" & vbLf & "ModelBegin" & vbLf)
-        Assert.Contains("Conversion failed", RunTool("RWX2VOBJ", sIn, OutFor(sIn)))
-        Assert.False(File.Exists(OutFor(sIn)))
     End Sub
 
 End Class

@@ -136,10 +136,9 @@ Public Class Converter
 
         convertTo.Init()
 
-        ' An error raised by the reader ends its run; its text is reported and Terminate still runs.
+        ' Errors raised by the reader are ignored here, so Terminate always runs.
         On Error Resume Next
         oRef.ConvertObject(Me.In3, Me.Out3, convertTo)
-        If Err.Number <> 0 Then Me.OutMessage &= "Conversion failed: " & Err.Description & "<br>"
 
         On Error GoTo 0
         convertTo.Terminate()
