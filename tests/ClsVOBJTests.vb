@@ -236,6 +236,21 @@ Public Class ClsVOBJTests
     End Sub
 
     <Fact>
+    Public Sub PrecisionRoundsOnlyTheTransformedPoints()
+        ' Precision is set before loading, as frmProcessing does
+        Dim oV As New ClsVOBJ, oW As New ClsVOBJ
+        oV.Precision = 2 : oW.Precision = 2
+        oV.LoadObjectFromString("FX=Vector" & vbCrLf & "Data 10,10,0")
+        oW.LoadObjectFromString("FX=Vector" & vbCrLf & "Data 1.23456,0.005,2.71828")
+        oV.TransformObject(0, 0, 0, 0, 0, 0, 0, 0, 45, 100, 100, 100, 0, 0, 0, True)
+        oW.TransformObject(0, 0, 0, 0, 0, 0, 0, 0, 0, 100, 100, 100, 0, 0, 0, True)
+        Assert.Equal(1414.21, Math.Abs(Pt(oV, 0).X) + Math.Abs(Pt(oV, 0).Y), 9)
+        Assert.Equal(123.46, Pt(oW, 0).X, 9)
+        Assert.Equal(0.5, Pt(oW, 0).Y, 9)
+        Assert.Equal(271.83, Pt(oW, 0).Z, 9)
+    End Sub
+
+    <Fact>
     Public Sub CloneAndMergeKeepPointsColoursAndReferences()
         Dim oMerge As New clsVOBJMerge
         Dim oBall As ClsVOBJ = Load(Balls)

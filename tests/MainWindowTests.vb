@@ -215,6 +215,14 @@ Public Class MainWindowTests
                        Assert.False(go.Enabled)
                        frm.RotateZ.Text = "0"
                        Assert.True(go.Enabled)
+                       ' A bar where a sign may stand.
+                       frm.PosX.Text = "|5"
+                       Assert.False(go.Enabled)
+                       frm.PosX.Text = "-5"
+                       Assert.True(go.Enabled)
+                       frm.DistX.Text = "|5"
+                       Assert.False(go.Enabled)
+                       frm.DistX.Text = "0"
                        ' A missing input file.
                        frm.In1.Text = Win(Path.Combine(d, "missing.vobj"))
                        Assert.False(go.Enabled)

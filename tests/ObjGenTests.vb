@@ -94,6 +94,30 @@ Public Class ObjGenTests
         Next
     End Sub
 
+    <Fact>
+    Public Sub WrongFieldDisablesGoAndPreview()
+        If ProgSettings.aObjGrid Is Nothing Then
+            ProgSettings.GetSettings()
+            ProgSettings.SettingsStringsToArrays()
+        End If
+        Dim f As New frmObjGen
+        Try
+            f.Show()
+            For Each r As DataGridViewRow In f.SelObj.Rows
+                If CStr(r.Cells(0).Value) = "sphere" Then f.SelObj.CurrentCell = r.Cells(1)
+            Next
+            ' the output field takes a path written with backslashes
+            f.Out.Text = (Path.GetTempPath() & "sphere.vobj").Replace("/", "\")
+            f.grpFields.Controls("Inp3").Text = "10"
+            Assert.True(f.Controls("btnPreview").Enabled)
+            f.grpFields.Controls("Inp3").Text = ""
+            Assert.False(f.Controls("btnGo").Enabled)
+            Assert.False(f.Controls("btnPreview").Enabled)
+        Finally
+            f.Dispose()
+        End Try
+    End Sub
+
     ''' <summary>
     ''' The cog's taper moves the outer corners of each tooth towards its middle.
     ''' </summary>

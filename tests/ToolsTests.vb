@@ -251,6 +251,38 @@ Public Class ToolsTests
     End Sub
 
     <Fact>
+    Public Sub Asc2VobjOpensAnObjectForEachNamedObjectAfterTheAmbientLine()
+        Dim sObj As String = "Tri-mesh, Vertices: 3     Faces: 1" & vbLf & "Vertex list:" & vbLf & "Vertex 0:  X:0     Y:0     Z:{0}" & vbLf &
+            "Vertex 1:  X:100     Y:0     Z:{0}" & vbLf & "Vertex 2:  X:0     Y:100     Z:{0}" & vbLf & "Face list:" & vbLf & "Face 0:    A:0 B:1 C:2 AB:1 BC:1 CA:1" & vbLf
+        Dim sIn As String = Input("two.asc", "Ambient light color: Red=0.3 Green=0.3 Blue=0.3" & vbLf & "Named object: ""One""" & vbLf & String.Format(sObj, 0) &
+                                  "Named object: ""Two""" & vbLf & String.Format(sObj, 50))
+        RunTool("ASC2VOBJ", sIn, OutFor(sIn))
+        Assert.Equal(6, Points(OutFor(sIn)).Length)
+        Assert.Equal("3,4,5,3", Faces(OutFor(sIn))(1).Split(" "c)(0))
+    End Sub
+
+    <Fact>
+    Public Sub Off2VobjTakesVertexLinesOfSeveralDigits()
+        Dim sIn As String = Input("cube.off", "OFF" & vbLf & "8 6 0" & vbLf & "0 0 0" & vbLf & "10 0 0" & vbLf & "10 10 0" & vbLf & "0 10 0" & vbLf &
+                                  "0 0 10" & vbLf & "10 0 10" & vbLf & "10 10 10" & vbLf & "0 10 10" & vbLf & "4 0 1 2 3" & vbLf & "4 4 5 6 7" & vbLf &
+                                  "4 0 1 5 4" & vbLf & "4 1 2 6 5" & vbLf & "4 2 3 7 6" & vbLf & "4 3 0 4 7" & vbLf)
+        RunTool("OFF2VOBJ", sIn, OutFor(sIn))
+        Assert.Equal(8, Points(OutFor(sIn)).Length)
+        Assert.Equal(6, Faces(OutFor(sIn)).Length)
+    End Sub
+
+    <Fact>
+    Public Sub Obj2VobjNegativeIndicesCountBackFromAllVerticesRead()
+        Dim sV As String = "v 0 0 {0}" & vbLf & "v 100 0 {0}" & vbLf & "v 100 100 {0}" & vbLf & "v 0 100 {0}" & vbLf
+        Dim sIn As String = Input("neg.obj", "o a" & vbLf & String.Format(sV, 0) & String.Format(sV, 10) & String.Format(sV, 20) & "f 1 2 3" & vbLf & "f -3 -2 -1" & vbLf &
+                                  "o b" & vbLf & String.Format(sV, 30) & "f -4 -3 -2" & vbLf)
+        RunTool("OBJ2VOBJ", sIn, OutFor(sIn))
+        Assert.Equal({"0,1,2,0", "9,10,11,9", "12,13,14,12"}, Faces(OutFor(sIn)).Select(Function(f) f.Split(" "c)(0)).ToArray())
+        RunTool("OBJ2VOBJ", sIn, OutFor(sIn), Sub(ft) ft.SplitOn.Checked = True)
+        Assert.Equal({"0,1,2,0"}, Faces(Path.Combine(Path.GetDirectoryName(sIn), "neg-b.vobj")).Select(Function(f) f.Split(" "c)(0)).ToArray())
+    End Sub
+
+    <Fact>
     Public Sub UnusableInputGivesItsMessageInsteadOfOutput()
         Dim sIn As String = Input("none.plg", "this is no object" & vbLf)
         Assert.Contains("No Render386 object found", RunTool("PLG2VOBJ", sIn, OutFor(sIn)))

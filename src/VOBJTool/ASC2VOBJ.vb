@@ -86,8 +86,7 @@ Public Class ASC2VOBJ
 
                     If Left(LCase(sLine), 21) = "ambient light color: " Then
 
-                        ' This flag is never reset, so from here on every named object renames the
-                        ' last object instead of creating one.
+                        ' Only the first named object after this line takes over the object opened here.
                         foundGroupStart = True
                         oConv.NewObject("")
 
@@ -126,6 +125,7 @@ Public Class ASC2VOBJ
                         Else
                             frmProcessing.IEMessage("name existing object: " & objectName, False, "1", False, 1)
                             oConv.Objects(oConv.Count - 1).ObjName = objectName
+                            foundGroupStart = False
                         End If
 
                         ' A count of 0 means no expected size, so the list ends only at the next

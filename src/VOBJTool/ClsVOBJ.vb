@@ -48,17 +48,10 @@ Public Class ClsVOBJ
     Private VM As New VectorMath
 
     ''' <summary>
-    ''' -1 = no rounding, else the number of decimals X, Y and Z are rounded to. Set it before
-    ''' loading; the point list rounds as it stores.
+    ''' -1 = no rounding, else the number of decimals X, Y and Z are rounded to at the end of
+    ''' TransformObject; the points stay unrounded while they are read and transformed.
     ''' </summary>
-    Public Property Precision() As Integer
-        Get
-            Return oPoints.Precision
-        End Get
-        Set(ByVal value As Integer)
-            oPoints.Precision = value
-        End Set
-    End Property
+    Public Property Precision() As Integer = -1
 
 #Region "Counts and Accessors"
     Public ReadOnly Property PointCount() As Integer
@@ -277,9 +270,7 @@ Public Class ClsVOBJ
     ''' Empties the object. FX and Precision stay, the caller writes the object back in its FX.
     ''' </summary>
     Public Sub ResetAll()
-        Dim iPrec As Integer = Precision
         oPoints = New VectorList
-        oPoints.Precision = iPrec
         oPolys = New QuadPolyList
         ReDim aColors(0) : iColorCount = 0
         ReDim aAnims(0) : iAnimCount = 0

@@ -87,7 +87,7 @@ Public Class OFF2VOBJ
               pt = True
             End If
 
-            If RegExTest(TInt, "^([0-9]{1,5}(\s){0,1}){4,}$", 0, -1, -1) Then
+            If RegExTest(TInt, "^([0-9]{1,5})(\s[0-9]{1,5}){3,}$", 0, -1, -1) Then
               dog = True
             End If
 

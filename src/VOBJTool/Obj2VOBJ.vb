@@ -55,6 +55,7 @@ Public Class Obj2VOBJ
         DefaultColorG = DefaultG
         DefaultColorB = DefaultB
         Dim tGrp As String = ""
+        Dim iVertsRead As Integer = 0 'vertices of all objects so far, as positive indices count
         Dim tColor1Num As Integer = 1, ActColor1 As Integer
         Dim DefaultShadow1 As Integer
         ActColor1 = Me.DefaultAlpha
@@ -161,6 +162,7 @@ Public Class Obj2VOBJ
                         ' Shorter lines are dropped, and tGrp is kept for the next vertex.
                         If UBound(V) >= 2 Then
                             oConv.Objects(oConv.Count - 1).Vectors.Add(CDbl(V(0)), CDbl(V(1)), CDbl(V(2)), tGrp)
+                            iVertsRead += 1
                             tGrp = ""
                         End If
 
@@ -182,10 +184,10 @@ Public Class Obj2VOBJ
                                 V(B) = Left(V(B), InStr(V(B), "/", CompareMethod.Text) - 1)
                             End If
                             If V(B) <> "" And IsNumeric(V(B)) Then
-                                ' A negative index counts back from the current object's vectors:
-                                ' -1 with 8 vectors becomes 7.
+                                ' A negative index counts back from all vectors read so far and
+                                ' becomes the 1-based number of a positive one: -1 with 8 vectors becomes 8.
                                 If CInt(V(B)) < 0 Then
-                                    V(B) = oConv.Objects(oConv.Count - 1).Vectors.Count - Math.Abs(CInt(V(B)))
+                                    V(B) = iVertsRead + 1 + CInt(V(B))
                                 End If
                                 C &= V(B)
                                 If B < UBound(V) Then C &= ","

@@ -453,7 +453,7 @@ Partial Class frmMain
           Me.DistZ.Name = "DistZ"
           Me.DistZ.Size = New System.Drawing.Size(58, 20)
           Me.DistZ.TabIndex = 56
-          Me.DistZ.Tag = "^(([+|-]?\d+(\.\d*)?)|([+|-]?(\d*\.)?\d+))$"
+          Me.DistZ.Tag = "^(([+-]?\d+(\.\d*)?)|([+-]?(\d*\.)?\d+))$"
           Me.DistZ.Text = "0.00"
           '
           'DistY
@@ -462,7 +462,7 @@ Partial Class frmMain
           Me.DistY.Name = "DistY"
           Me.DistY.Size = New System.Drawing.Size(58, 20)
           Me.DistY.TabIndex = 54
-          Me.DistY.Tag = "^(([+|-]?\d+(\.\d*)?)|([+|-]?(\d*\.)?\d+))$"
+          Me.DistY.Tag = "^(([+-]?\d+(\.\d*)?)|([+-]?(\d*\.)?\d+))$"
           Me.DistY.Text = "0.00"
           '
           'DistX
@@ -471,7 +471,7 @@ Partial Class frmMain
           Me.DistX.Name = "DistX"
           Me.DistX.Size = New System.Drawing.Size(58, 20)
           Me.DistX.TabIndex = 52
-          Me.DistX.Tag = "^(([+|-]?\d+(\.\d*)?)|([+|-]?(\d*\.)?\d+))$"
+          Me.DistX.Tag = "^(([+-]?\d+(\.\d*)?)|([+-]?(\d*\.)?\d+))$"
           Me.DistX.Text = "0.00"
           '
           'lblCloneSize
@@ -1147,7 +1147,7 @@ Partial Class frmMain
           Me.PosZ.Name = "PosZ"
           Me.PosZ.Size = New System.Drawing.Size(58, 20)
           Me.PosZ.TabIndex = 33
-          Me.PosZ.Tag = "^(([+|-]?\d+(\.\d*)?)|([+|-]?(\d*\.)?\d+))$"
+          Me.PosZ.Tag = "^(([+-]?\d+(\.\d*)?)|([+-]?(\d*\.)?\d+))$"
           Me.PosZ.Text = "0.00"
           '
           'PosY
@@ -1157,7 +1157,7 @@ Partial Class frmMain
           Me.PosY.Name = "PosY"
           Me.PosY.Size = New System.Drawing.Size(58, 20)
           Me.PosY.TabIndex = 31
-          Me.PosY.Tag = "^(([+|-]?\d+(\.\d*)?)|([+|-]?(\d*\.)?\d+))$"
+          Me.PosY.Tag = "^(([+-]?\d+(\.\d*)?)|([+-]?(\d*\.)?\d+))$"
           Me.PosY.Text = "0.00"
           '
           'PosX
@@ -1167,7 +1167,7 @@ Partial Class frmMain
           Me.PosX.Name = "PosX"
           Me.PosX.Size = New System.Drawing.Size(58, 20)
           Me.PosX.TabIndex = 29
-          Me.PosX.Tag = "^(([+|-]?\d+(\.\d*)?)|([+|-]?(\d*\.)?\d+))$"
+          Me.PosX.Tag = "^(([+-]?\d+(\.\d*)?)|([+-]?(\d*\.)?\d+))$"
           Me.PosX.Text = "0.00"
           '
           'lblSize

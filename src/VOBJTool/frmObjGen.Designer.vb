@@ -920,7 +920,7 @@ Partial Class frmObjGen
         Me.OffZ.Name = "OffZ"
         Me.OffZ.Size = New System.Drawing.Size(58, 20)
         Me.OffZ.TabIndex = 109
-        Me.OffZ.Tag = "^(([+|-]?\d+(\.\d*)?)|([+|-]?(\d*\.)?\d+))$"
+        Me.OffZ.Tag = "^(([+-]?\d+(\.\d*)?)|([+-]?(\d*\.)?\d+))$"
         Me.OffZ.Text = "0"
         '
         'OffY
@@ -930,7 +930,7 @@ Partial Class frmObjGen
         Me.OffY.Name = "OffY"
         Me.OffY.Size = New System.Drawing.Size(58, 20)
         Me.OffY.TabIndex = 108
-        Me.OffY.Tag = "^(([+|-]?\d+(\.\d*)?)|([+|-]?(\d*\.)?\d+))$"
+        Me.OffY.Tag = "^(([+-]?\d+(\.\d*)?)|([+-]?(\d*\.)?\d+))$"
         Me.OffY.Text = "0"
         '
         'OffX
@@ -940,7 +940,7 @@ Partial Class frmObjGen
         Me.OffX.Name = "OffX"
         Me.OffX.Size = New System.Drawing.Size(58, 20)
         Me.OffX.TabIndex = 107
-        Me.OffX.Tag = "^(([+|-]?\d+(\.\d*)?)|([+|-]?(\d*\.)?\d+))$"
+        Me.OffX.Tag = "^(([+-]?\d+(\.\d*)?)|([+-]?(\d*\.)?\d+))$"
         Me.OffX.Text = "0"
         '
         'lblOffset

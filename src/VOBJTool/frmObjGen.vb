@@ -620,7 +620,7 @@ Public Class frmObjGen
     ''' <summary>
     ''' Checks every visible textbox one level inside the Panel2 groups against the pattern in its
     ''' Tag, passing AccessibleDescription to ValueCheck as an extra flag. A single failure disables
-    ''' Go.
+    ''' Go and Preview.
     ''' </summary>
     Private Sub ValidateForm()
         Dim isvalidate As Integer = 1
@@ -648,6 +648,7 @@ Public Class frmObjGen
                 Next
             Next i
             If isvalidate = 0 Then btnGo.Enabled = False Else btnGo.Enabled = True
+            btnPreview.Enabled = btnGo.Enabled
 
         End If
     End Sub

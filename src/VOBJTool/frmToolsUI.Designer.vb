@@ -742,7 +742,7 @@ Partial Class frmTools
         Me.ScaleFactor.Name = "ScaleFactor"
         Me.ScaleFactor.Size = New System.Drawing.Size(58, 20)
         Me.ScaleFactor.TabIndex = 120
-        Me.ScaleFactor.Tag = "^(([+|-]?\d+(\.\d*)?)|([+|-]?(\d*\.)?\d+))$"
+        Me.ScaleFactor.Tag = "^(([+-]?\d+(\.\d*)?)|([+-]?(\d*\.)?\d+))$"
         Me.ScaleFactor.Text = "1.00"
         '
         'lblScaleFactor
@@ -826,7 +826,7 @@ Partial Class frmTools
         Me.OffZ.Name = "OffZ"
         Me.OffZ.Size = New System.Drawing.Size(58, 20)
         Me.OffZ.TabIndex = 111
-        Me.OffZ.Tag = "^(([+|-]?\d+(\.\d*)?)|([+|-]?(\d*\.)?\d+))$"
+        Me.OffZ.Tag = "^(([+-]?\d+(\.\d*)?)|([+-]?(\d*\.)?\d+))$"
         Me.OffZ.Text = "0.00"
         '
         'OffY
@@ -836,7 +836,7 @@ Partial Class frmTools
         Me.OffY.Name = "OffY"
         Me.OffY.Size = New System.Drawing.Size(58, 20)
         Me.OffY.TabIndex = 110
-        Me.OffY.Tag = "^(([+|-]?\d+(\.\d*)?)|([+|-]?(\d*\.)?\d+))$"
+        Me.OffY.Tag = "^(([+-]?\d+(\.\d*)?)|([+-]?(\d*\.)?\d+))$"
         Me.OffY.Text = "0.00"
         '
         'OffX
@@ -846,7 +846,7 @@ Partial Class frmTools
         Me.OffX.Name = "OffX"
         Me.OffX.Size = New System.Drawing.Size(58, 20)
         Me.OffX.TabIndex = 109
-        Me.OffX.Tag = "^(([+|-]?\d+(\.\d*)?)|([+|-]?(\d*\.)?\d+))$"
+        Me.OffX.Tag = "^(([+-]?\d+(\.\d*)?)|([+-]?(\d*\.)?\d+))$"
         Me.OffX.Text = "0.00"
         '
         'lblOffset
