@@ -13,17 +13,9 @@ Public Class ObjGenTests
     ''' shows it); offsets are "X|Y|Z".
     ''' </summary>
     Private Shared Function Generate(ByVal sKey As String, ByVal iSchema As Integer, ByVal sInputs As String, Optional ByVal sOff As String = "0|0|0") As ClsVOBJ
-        If ProgSettings.aObjGrid Is Nothing Then
-            ProgSettings.GetSettings()
-            ProgSettings.SettingsStringsToArrays()
-        End If
         Dim sFile As String = Path.GetTempFileName() & ".vobj"
-        Dim f As New frmObjGen
+        Dim f As frmObjGen = OpenOn(sKey)
         Try
-            f.Show()
-            For Each r As DataGridViewRow In f.SelObj.Rows
-                If CStr(r.Cells(0).Value) = LCase(sKey) Then f.SelObj.CurrentCell = r.Cells(1)
-            Next
             Assert.Equal(LCase(sKey), ProgSettings.sSelObj)
             Dim aInp() As String = Split(sInputs, "|")
             For i As Integer = 0 To aInp.Length - 1
@@ -41,6 +33,20 @@ Public Class ObjGenTests
             f.Dispose()
             File.Delete(sFile)
         End Try
+    End Function
+
+    'the generator window, shown with the object picked in its list
+    Private Shared Function OpenOn(ByVal sKey As String) As frmObjGen
+        If ProgSettings.aObjGrid Is Nothing Then
+            ProgSettings.GetSettings()
+            ProgSettings.SettingsStringsToArrays()
+        End If
+        Dim f As New frmObjGen
+        f.Show()
+        For Each r As DataGridViewRow In f.SelObj.Rows
+            If CStr(r.Cells(0).Value) = LCase(sKey) Then f.SelObj.CurrentCell = r.Cells(1)
+        Next
+        Return f
     End Function
 
     ''' <summary>
@@ -96,16 +102,8 @@ Public Class ObjGenTests
 
     <Fact>
     Public Sub WrongFieldDisablesGoAndPreview()
-        If ProgSettings.aObjGrid Is Nothing Then
-            ProgSettings.GetSettings()
-            ProgSettings.SettingsStringsToArrays()
-        End If
-        Dim f As New frmObjGen
+        Dim f As frmObjGen = OpenOn("sphere")
         Try
-            f.Show()
-            For Each r As DataGridViewRow In f.SelObj.Rows
-                If CStr(r.Cells(0).Value) = "sphere" Then f.SelObj.CurrentCell = r.Cells(1)
-            Next
             ' the output field takes a path written with backslashes
             f.Out.Text = (Path.GetTempPath() & "sphere.vobj").Replace("/", "\")
             f.grpFields.Controls("Inp3").Text = "10"

@@ -51,7 +51,7 @@ Public Class ClsVOBJ
     ''' -1 = no rounding, else the number of decimals X, Y and Z are rounded to at the end of
     ''' TransformObject; the points stay unrounded while they are read and transformed.
     ''' </summary>
-    Public Property Precision() As Integer = -1
+    Public Precision As Integer = -1
 
 #Region "Counts and Accessors"
     Public ReadOnly Property PointCount() As Integer
