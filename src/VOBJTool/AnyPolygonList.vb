@@ -77,9 +77,9 @@ Public Class AnyPolygonList
         ' Restores the spare empty slot at Polygons(Count) for the next Add.
         ReDim Preserve Polygons(Count)
         Polygons(Count) = New AnyPolygon
-        ' The list holds each ColorID followed by "|". A ColorID is counted only when that text is
-        ' not already found in the list.
-        If InStr(UsedCOlorsList, ColorID & "|", CompareMethod.Text) = 0 Then
+        ' The list holds each ColorID followed by "|". A ColorID is counted only when it is not
+        ' already a whole entry in the list.
+        If InStr("|" & UsedCOlorsList, "|" & ColorID & "|", CompareMethod.Text) = 0 Then
             UsedCOlorsList = UsedCOlorsList & ColorID & "|"
             UsedColorsCount = UsedColorsCount + 1
         End If
@@ -299,7 +299,7 @@ Public Class AnyPolygonList
         Dim nPoly As Integer
         Dim nPoint As Integer
         Dim AngleC As Double
-        Dim iNewX, iNewY, iNewZ As Integer
+        Dim iNewX, iNewY, iNewZ As Double
         Dim FNV As Structures.Vertex
         Dim iAngle As Double
         ' VM is late-bound through Object, so a wrong member name fails only at run time.
@@ -307,6 +307,7 @@ Public Class AnyPolygonList
         If Count = 0 Then Exit Sub
         Dim CPV As Structures.Vertex
         Dim iNx, iNy, iNz As Double
+        Dim iPx, iPy, iPz As Double
         Dim RotX, RotZ As Double
         Dim iStartDir As Structures.Vertex
         iStartDir = VM.VectorInput(0, 0, 1)
@@ -334,9 +335,12 @@ Public Class AnyPolygonList
                     iNx = Polygons(nPoly).Coords(nPoint).NX
                     iNy = Polygons(nPoly).Coords(nPoint).NY
                     iNz = Polygons(nPoly).Coords(nPoint).NZ
+                    iPx = Polygons(nPoly).Coords(nPoint).X
+                    iPy = Polygons(nPoly).Coords(nPoint).Y
+                    iPz = Polygons(nPoly).Coords(nPoint).Z
 
-                    ' The results are stored in Integer variables, so each rotated component is
-                    ' rounded to a whole number.
+                    ' The results are stored in Double variables, so each rotated component keeps
+                    ' its fraction.
                     iNewX = VM.CalcXTransRot(iNx, iNy, iNz, RotX, RotZ, 0, 1, 1, 1, 0)
                     iNewY = VM.CalcYTransRot(iNx, iNy, iNz, RotX, RotZ, 0, 1, 1, 1, 0)
                     iNewZ = VM.CalcZTransRot(iNx, iNy, iNz, RotX, RotZ, 0, 1, 1, 1, 0)
@@ -344,9 +348,9 @@ Public Class AnyPolygonList
                     Polygons(nPoly).Coords(nPoint).NY = iNewY
                     Polygons(nPoly).Coords(nPoint).NZ = iNewZ
 
-                    Polygons(nPoly).Coords(nPoint).X = iNewX
-                    Polygons(nPoly).Coords(nPoint).Y = iNewY
-                    Polygons(nPoly).Coords(nPoint).Z = iNewZ
+                    Polygons(nPoly).Coords(nPoint).X = VM.CalcXTransRot(iPx, iPy, iPz, RotX, RotZ, 0, 1, 1, 1, 0)
+                    Polygons(nPoly).Coords(nPoint).Y = VM.CalcYTransRot(iPx, iPy, iPz, RotX, RotZ, 0, 1, 1, 1, 0)
+                    Polygons(nPoly).Coords(nPoint).Z = VM.CalcZTransRot(iPx, iPy, iPz, RotX, RotZ, 0, 1, 1, 1, 0)
                 Next
             End If
             My.Application.DoEvents()
