@@ -54,12 +54,15 @@ Public Class ClsVOBJT2Q
                     ' When the three rounded values sum to zero, x and y are recomputed with a 45
                     ' rotation argument before measuring angles.
                     If p + p2 + p3 = 0 Then
-                        x1 = oV.CalcXTransRot(x1, y1, z1, 45, 0, 0, 1, 1, 1, 0)
+                        Dim rx1 = oV.CalcXTransRot(x1, y1, z1, 45, 0, 0, 1, 1, 1, 0)
                         y1 = oV.CalcYTransRot(x1, y1, z1, 45, 0, 0, 1, 1, 1, 0)
-                        x2 = oV.CalcXTransRot(x2, y2, z2, 45, 0, 0, 1, 1, 1, 0)
+                        x1 = rx1
+                        Dim rx2 = oV.CalcXTransRot(x2, y2, z2, 45, 0, 0, 1, 1, 1, 0)
                         y2 = oV.CalcYTransRot(x2, y2, z2, 45, 0, 0, 1, 1, 1, 0)
-                        a1 = oV.CalcXTransRot(a1, b1, a2, 45, 0, 0, 1, 1, 1, 0)
+                        x2 = rx2
+                        Dim ra1 = oV.CalcXTransRot(a1, b1, a2, 45, 0, 0, 1, 1, 1, 0)
                         b1 = oV.CalcYTransRot(a1, b1, a2, 45, 0, 0, 1, 1, 1, 0)
+                        a1 = ra1
                     End If
 
                     'Calcula si el triangulo se esta deformando del que realmente es para convertirlo a Quad
@@ -110,7 +113,7 @@ Public Class ClsVOBJT2Q
                 ' and match color, alpha and shadow unless those are ignored.
                 For j = i + 1 To LastI
                     'Si son puntualmente iguales del mismo tipo
-                    If newPoints(9, j) = -1 And _
+                    If newPoints(9, i) = -1 And newPoints(9, j) = -1 And _
                        ((newPoints(2, i) = newPoints(2, j) And newPoints(3, i) = newPoints(3, j)) Or _
                        (newPoints(2, i) = newPoints(3, j) And newPoints(3, i) = newPoints(2, j))) _
                        And (newPoints(6, i) = newPoints(6, j) Or bIgnoreColor = True) _
@@ -141,7 +144,7 @@ Public Class ClsVOBJT2Q
                         oV.DelVPolygon(newPoints(0, i))
                         InvalidPolygons += 1
                     Case Else 'it is a quad
-                        oV.UpdatePolygonPoints(i, newPoints(1, i), newPoints(2, i), newPoints(9, i), newPoints(3, i))
+                        oV.UpdatePolygonPoints(newPoints(0, i), newPoints(1, i), newPoints(2, i), newPoints(9, i), newPoints(3, i))
                 End Select
             Next
         End If
