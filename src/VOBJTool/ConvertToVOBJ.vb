@@ -185,9 +185,9 @@ Public Class ConvertToVOBJ
     End Sub
 
     Public Sub ObjectColorSet()
-        ' Before the first object, the color target has to be chosen here, because NewObject sets
-        ' oColors only after this call returns.
-        If Me.Count = 0 Then
+        ' Before the first object, and for every object with per-object files, the color target
+        ' has to be chosen here, because NewObject sets oColors only after this call returns.
+        If Me.Count = 0 Or Me.NewFilePerObj = 1 Then
             If Me.NewFilePerObj = 1 Then
                 Me.oColors = Me.Objects(Me.Count).Colors
             Else
