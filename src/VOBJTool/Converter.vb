@@ -136,14 +136,15 @@ Public Class Converter
 
         convertTo.Init()
 
-        ' Errors raised by the reader are ignored here, so Terminate always runs.
+        ' Errors raised by the reader are recorded in OutMessage, and Terminate always runs.
         On Error Resume Next
         oRef.ConvertObject(Me.In3, Me.Out3, convertTo)
-
+        Dim sErr As String = ""
+        If Err.Number <> 0 Then sErr = "Conversion failed: " & Err.Description & "<br>"
         On Error GoTo 0
         convertTo.Terminate()
 
-        Me.OutMessage &= oRef.OutMessage
+        Me.OutMessage &= oRef.OutMessage & sErr
 
     End Function
 
