@@ -152,6 +152,12 @@ Public Class GButton
         Dim r4 As New Rectangle(Me.Width - 3, 0, 3, Me.Height)
         e.Graphics.FillRectangle(oHB2, r4)
 
+        oBrush.Dispose()
+        format.Dispose()
+        oFillBrush.Dispose()
+        oHB1.Dispose()
+        oHB2.Dispose()
+
     End Sub
 
 #End Region
