@@ -86,6 +86,12 @@ Public Class GLabel
         Dim r4 As New Rectangle(Me.Width - 3, 0, 3, Me.Height)
         e.Graphics.FillRectangle(oHB2, r4)
 
+        format.Dispose()
+        oFillBrush.Dispose()
+        oHB2.Dispose()
+        oHB1.Dispose()
+        oBrush.Dispose()
+
     End Sub
 
 #End Region
