@@ -29,12 +29,12 @@ Public Class GVO2VOBJ
 
 
         ' ___________________ READ Input FILE ______________________ '
-        Dim myFile As New IO.FileStream(in3, IO.FileMode.Open, IO.FileAccess.ReadWrite)
+        Dim myFile As New IO.FileStream(in3, IO.FileMode.Open, IO.FileAccess.Read)
 
         Dim FileSize, StartAt As Integer ' Pointers
         Dim MyByte() As Byte
         Dim VertexType As Object
-        Dim VertexXXX, VertexYYY, VertexZZZ As Integer
+        Dim VertexXXX, VertexYYY, VertexZZZ As Double
         Dim NumVertex, NumColors, NumPolygons As Integer
         Dim Vert1, Vert2, Vert3, Col1 As Integer
         Dim FileOutput As String
