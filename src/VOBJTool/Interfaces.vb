@@ -526,6 +526,14 @@ Namespace VOBJTool
 
             If p.HasExited = True And iTmpDly < iTotalDelay Then
                 If File.Exists(sTempPath) Then File.Delete(sTempPath)
+            Else
+                p.EnableRaisingEvents = True
+                AddHandler p.Exited, Sub(sender As Object, e As EventArgs)
+                                         Try
+                                             If File.Exists(sTempPath) Then File.Delete(sTempPath)
+                                         Catch
+                                         End Try
+                                     End Sub
             End If
 
         End Sub
@@ -609,7 +617,7 @@ Namespace VOBJTool
 
                         Case Else
                             strFile1 = System.IO.Path.GetFileNameWithoutExtension(OutFileName) + System.IO.Path.GetExtension(OutFileName)
-                            tmppathname = Left(OutFileName, Len(OutFileName) - Len(strFile1) - 1)
+                            tmppathname = Left(OutFileName, Math.Max(0, Len(OutFileName) - Len(strFile1) - 1))
                             strExt1 = System.IO.Path.GetExtension(OutFileName)
                             strFile1 = Left(strFile1, Len(strFile1) - Len(strExt1))
                             inc = 1
@@ -799,6 +807,9 @@ Namespace VOBJTool
                 ' Move to the next row for each iteration of the loop.
                 y += 40
             Next j
+
+            b.Dispose()
+            MyFont.Dispose()
         End Sub
 #End Region
 
@@ -814,7 +825,7 @@ Namespace VOBJTool
             Dim raReturn() As String
 
             Dim sTempName As String
-            sTempName = Combine(Path.GetTempPath, Path.GetTempFileName & ".reg")
+            sTempName = Combine(Path.GetTempPath, Path.GetRandomFileName & ".reg")
 
             Dim sStr As String
             sStr = "Windows Registry Editor Version 5.00" & vbCrLf & _
@@ -869,9 +880,9 @@ Namespace VOBJTool
             ' we then read back the standard output.
             input.WriteLine("regedit /s " & Chr(34) & sFilePath & Chr(34))
 
-            Dim sOutput As String = output.ReadToEnd()
-
             input.Close()
+
+            Dim sOutput As String = output.ReadToEnd()
 
             oProcess.WaitForExit()
 
@@ -994,6 +1005,19 @@ Namespace VOBJTool
         End Function
 #End Region
 
+        Private Function IsNewerVersion(ByVal sCurrent As String, ByVal sRemote As String) As Boolean
+            Dim aCur() As String = Split(sCurrent, ".")
+            Dim aRem() As String = Split(sRemote, ".")
+            For i As Integer = 0 To Math.Max(UBound(aCur), UBound(aRem))
+                Dim lCur As Long = 0
+                Dim lRem As Long = 0
+                If i <= UBound(aCur) Then lCur = CLng(NumbersOnly(aCur(i)))
+                If i <= UBound(aRem) Then lRem = CLng(NumbersOnly(aRem(i)))
+                If lCur <> lRem Then Return lCur < lRem
+            Next
+            Return False
+        End Function
+
         Public Function CheckForProgramUpdates() As Integer
             'Check for updates
 
@@ -1036,7 +1060,7 @@ Namespace VOBJTool
                         End If
 
                         'Check the version to reference
-                        If Not sVRSN = "" And CInt(NumbersOnly(ProgSettings.VersionNumber)) < CInt(NumbersOnly(sVRSN)) Then
+                        If Not sVRSN = "" And IsNewerVersion(ProgSettings.VersionNumber, sVRSN) Then
                             Return 1
                         End If
 
@@ -1089,7 +1113,7 @@ Namespace VOBJTool
                         If UBound(s) > 1 Then
                             sFile = Trim(s(2))
 
-                            oFile = Combine(Path.GetTempPath, Path.GetTempFileName & ".exe")
+                            oFile = Combine(Path.GetTempPath, Path.GetRandomFileName & ".exe")
                             If File.Exists(oFile) Then
                                 File.Delete(oFile)
                             End If
@@ -1103,7 +1127,7 @@ Namespace VOBJTool
                                 'delete the download
                                 'restart the program
 
-                                batfile = Combine(Path.GetTempPath, Path.GetTempFileName & ".bat")
+                                batfile = Combine(Path.GetTempPath, Path.GetRandomFileName & ".bat")
 
                                 'set up the string
                                 strBat = ""
