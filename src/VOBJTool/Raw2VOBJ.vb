@@ -5,9 +5,9 @@ Imports VOBJTool
 
 Namespace VOBJTool
 ''' <summary>
-''' Point dictionary, output text and counters are fields that nothing here resets. A second
-''' ConvertObject call on the same instance carries the earlier file's points and counts into the
-''' new output.
+''' Point dictionary, output text and counters are fields that ConvertObject resets at the start
+''' of each call. A second ConvertObject call on the same instance starts from an empty point list
+''' and zero counts.
 ''' </summary>
 Public Class Raw2Vobj
     'X=LEFT/RIGHT
@@ -39,6 +39,13 @@ Public Class Raw2Vobj
         Dim iLcv As Integer
         Dim oColor As Structures.OColor, oColor2 As Structures.OColor
         Dim oColors As New VOBJColors
+
+        objDictionary.Clear()
+        sDataO = ""
+        sHd = ""
+        sPolyO = ""
+        iPYCnt = 0
+        iDPCnt = 0
 
         ' DefaultR, DefaultG and DefaultB are read once here, so they must be set before the call.
         ' Colour 2 is derived from colour 1 and (20, 10, 20) by ColorSubtract.
