@@ -264,6 +264,7 @@ Public Class UpdateMessage
                     str += obj.PolygonIndex(i).Color & vbTab
                     str += obj.PolygonIndex(i).Alpha & vbTab
                     str += obj.PolygonIndex(i).Shadow & vbTab
+                    str += obj.PolygonIndex(i).Comment & vbTab
                     str += obj.PolygonIndex(i).StatusFlag & vbTab
                     str += obj.PolygonIndex(i).Dups & vbTab
                     str += obj.PolygonIndex(i).CClockWise & vbTab
