@@ -337,7 +337,7 @@ NextC:      Next
                 ColorHex = ColorHex & Space(iIndent) & Replace(Space(63), " ", "-") & vbCrLf
                 If Me.Count = 0 Then ColorHex = ColorHex & Space(iIndent) & "no-data" & vbCrLf : GoTo OutL
                 Dim PClrDump As Integer
-                For PClrDump = 0 To Me.Count - 1
+                For PClrDump = 1 To Me.Count
                     ColorHex = ColorHex & Space(iIndent) & Left(PClrDump.ToString & Space(5), 5) & "|"
                     ColorHex = ColorHex & Space(iIndent) & Right(Space(5) & Me.Colors(PClrDump).ID.ToString, 5) & "|"
                     ColorHex = ColorHex & Space(iIndent) & Right(Space(5) & Me.Colors(PClrDump).R.ToString, 5) & "|"
