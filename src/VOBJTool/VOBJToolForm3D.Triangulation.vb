@@ -76,9 +76,9 @@ Public Class Triangulation
                     x2 = oAnyPolygon.Coords((q1 + 1) Mod numTris).NX
                     y2 = oAnyPolygon.Coords((q1 + 1) Mod numTris).NY
 
-                    ' Only edges whose ends lie strictly on opposite sides of cy count. An
-                    ' endpoint exactly at cy never counts, and y2 - y1 cannot be zero here.
-                    If (y1 - cy) * (y2 - cy) < 0 Then
+                    ' Only edges whose ends lie on opposite sides of cy count, with an endpoint
+                    ' exactly at cy treated as lying below it, so y2 - y1 cannot be zero here.
+                    If (y1 > cy) <> (y2 > cy) Then
                         r = Math.Round(x1 + (x2 - x1) * (cy - y1) / (y2 - y1), 4)
                         If r < cx Then
                             NumIntersections = NumIntersections + 1
@@ -123,21 +123,13 @@ Public Class Triangulation
                             '  The ear is rejected if the polygon edge crosses the new side
                             '  of the triangle.
 
-                            If bx <> 0 Then
-                                denom = ay - ax * by / bx
-                            Else
-                                denom = 0
-                            End If
+                            denom = bx * ay - ax * by
 
                             If denom <> 0 Then
-                                mua = Math.Round(((y2 - y1) + by * (x1 - x2) / bx) / denom, 4)
+                                mua = Math.Round((bx * (y2 - y1) - by * (x2 - x1)) / denom, 4)
+                                mub = Math.Round((ax * (y2 - y1) - ay * (x2 - x1)) / denom, 4)
                             Else
                                 mua = 0
-                            End If
-
-                            If bx <> 0 Then
-                                mub = Math.Round(((x1 - x2) + mua * ax) / bx, 4)
-                            Else
                                 mub = 0
                             End If
 
