@@ -138,8 +138,8 @@ Public Class VectorList
         Dim i As Integer, sOut As String = ""
         If Me.Count > 0 Then
             For i = 0 To Me.Count - 1
-                ' The numbers are written in the current culture's number format.
-                sOut &= "Data " & Me.Vectors(i).X & "," & Me.Vectors(i).Y & "," & Me.Vectors(i).Z
+                ' The numbers are written in the invariant number format.
+                sOut &= "Data " & Me.Vectors(i).X.ToString(System.Globalization.CultureInfo.InvariantCulture) & "," & Me.Vectors(i).Y.ToString(System.Globalization.CultureInfo.InvariantCulture) & "," & Me.Vectors(i).Z.ToString(System.Globalization.CultureInfo.InvariantCulture)
                 If Me.Vectors(i).Comment <> "" And Me.PreserveCmts = 1 Then sOut &= "; " & Me.Vectors(i).Comment
                 sOut &= vbCrLf
                 ' DoEvents lets the form handle messages on every pass, so event handlers can run
@@ -230,7 +230,7 @@ Public Class VectorList
         'Check first
         If Me.MinSize < 250 And Me.MinSize <> 0 Then
             'then Min ( needed for small objects)
-            rScale = Math.Round(250 / CDbl(Me.MinSize), 4)
+            rScale = rScale * Math.Round(250 / CDbl(Me.MinSize), 4)
         End If
 
         'apply calculated SF 
