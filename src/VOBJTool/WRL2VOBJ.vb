@@ -136,7 +136,7 @@ Public Class WRL2VOBJ
                                     vstr1 = Right(vstr1, Len(vstr1) - 12)
                                     pstr2 = Split(vstr1, " ")
                                     If UBound(pstr2) >= 2 Then
-                                        vs = vs & "L" & vbTab & CStr(oConv.Count - 1) & "," & pstr2(0) & "," & pstr2(1) & "," & pstr2(2)
+                                        vs = vs & "L" & vbTab & CStr(oConv.iObjCnt - 1) & "," & pstr2(0) & "," & pstr2(1) & "," & pstr2(2)
                                         If rstr <> "" Then vs = vs & rstr & vbNewLine Else vs = vs & vbNewLine
                                         rstr = ""
                                     End If
@@ -155,7 +155,7 @@ Public Class WRL2VOBJ
                                         If x0 < 0 Then x0 = 360 + x0
                                         If y0 < 0 Then y0 = 360 + y0
                                         If z0 < 0 Then z0 = 360 + z0
-                                        vs = vs & "R" & vbTab & CStr(oConv.Count - 1) & "," & x0 & "," & y0 & "," & z0
+                                        vs = vs & "R" & vbTab & CStr(oConv.iObjCnt - 1) & "," & x0 & "," & y0 & "," & z0
                                         If rstr <> "" Then vs = vs & rstr & vbNewLine Else vs = vs & vbNewLine
                                         rstr = ""
                                     End If
@@ -241,17 +241,16 @@ Public Class WRL2VOBJ
                                     pstr2 = Split(vstr1, " ")
                                     If UBound(pstr2) >= 2 Then
                                         ' Values are scaled to 0 to 255 only when all three are
-                                        ' numeric. Otherwise they are passed to CInt as they
-                                        ' stand.
+                                        ' numeric. Otherwise the line is skipped.
                                         If pstr2(0) <> "" And IsNumeric(pstr2(0)) And pstr2(1) <> "" And IsNumeric(pstr2(1)) And pstr2(2) <> "" And IsNumeric(pstr2(2)) Then
                                             pstr2(0) = CStr(Round((255 * pstr2(0)), 0))
                                             pstr2(1) = CStr(Round((255 * pstr2(1)), 0))
                                             pstr2(2) = CStr(Round((255 * pstr2(2)), 0))
+                                            vs = vs & "I" & vbTab & CInt(pstr2(0)) & "," & CInt(pstr2(1)) & "," & CInt(pstr2(2))
+                                            If rstr <> "" Then vs = vs & rstr & vbNewLine Else vs = vs & vbNewLine
+                                            rstr = ""
+                                            oConv.iColCnt = oConv.iColCnt + 1
                                         End If
-                                        vs = vs & "I" & vbTab & CInt(pstr2(0)) & "," & CInt(pstr2(1)) & "," & CInt(pstr2(2))
-                                        If rstr <> "" Then vs = vs & rstr & vbNewLine Else vs = vs & vbNewLine
-                                        rstr = ""
-                                        oConv.iColCnt = oConv.iColCnt + 1
                                     End If
                                 End If
                             End If
@@ -353,7 +352,7 @@ Public Class WRL2VOBJ
                         Try
                             oConv.NewObject(objname)
                             skipwrl = False : start2 = DefaultAlpha : vcount = DefaultShadow : polydesc = ""
-                            ctemp = oConv.oColors.ColorInput(b, g, r)
+                            ctemp = oConv.oColors.ColorInput(DefaultR, DefaultG, DefaultB)
                             addCR = True : ifp = False : ilp = False : idp = False : ixp = False
                             ' Fresh lists for each object keep vertex colours from carrying over
                             ' to the next object.
@@ -435,10 +434,11 @@ Public Class WRL2VOBJ
         cList1 = Nothing
         vc = Nothing
         Try
-            ' Output errors are only written to the console.
+            ' Output errors are written to the console and passed on to the caller.
             oConv.FinalizeOutput()
         Catch ex As Exception
             Console.WriteLine("WRL Finalize Output")
+            Throw
         End Try
     End Sub
 
