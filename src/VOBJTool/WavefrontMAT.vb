@@ -180,7 +180,7 @@ NI:         Next
                 If Me.Count > 0 Then
                     MatHex = MatHex & Me.Materials(0).Names & vbCrLf
                     MatHex = MatHex & Replace(Space(50), " ", "-") & vbCrLf
-                    For i = 0 To Count - 1
+                    For i = 1 To Count
                         MatHex = MatHex & Me.Materials(i).ToString & vbCrLf
                     Next
                     MatHex = MatHex & vbCrLf
