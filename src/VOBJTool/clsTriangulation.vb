@@ -32,10 +32,10 @@ Public Class clsTriangulation
                 'Find left most point of line on center line
                 i = 0
                 For intLeftPoint = 0 To intTotalPoints - 1
-                    xAU = aCoords(0, intLeftPoint)
-                    yAU = aCoords(1, intLeftPoint)
-                    xBV = aCoords(0, (intLeftPoint + 1) Mod intTotalPoints)
-                    yBV = aCoords(1, (intLeftPoint + 1) Mod intTotalPoints)
+                    xAU = aCoords(0, aPoints(intLeftPoint))
+                    yAU = aCoords(1, aPoints(intLeftPoint))
+                    xBV = aCoords(0, aPoints((intLeftPoint + 1) Mod intTotalPoints))
+                    yBV = aCoords(1, aPoints((intLeftPoint + 1) Mod intTotalPoints))
                     'check for any line crossing center line only, not both. The Check for two signs should not equal one. 
                     If (yAU - EarCenterY) * (yBV - EarCenterY) < 0 Then
 
@@ -61,8 +61,8 @@ Public Class clsTriangulation
                     'Check all points for a point inside
                     intCounter = (intPos + 3) Mod intTotalPoints
                     Do While intCounter <> intPos
-                        xCW = aCoords(0, intCounter)
-                        yCW = aCoords(1, intCounter)
+                        xCW = aCoords(0, aPoints(intCounter))
+                        yCW = aCoords(1, aPoints(intCounter))
                         x2Length = xCW - xBV
                         y2Length = yCW - yBV
                         If nodupe(xAU, yAU, xBV, yBV, xCW, yCW) = True AndAlso ((x1Length <> x2Length Or xAU <> xBV Or y1Length <> y2Length Or yAU <> yBV) And x2Length <> 0 And (y1Length - x1Length * y2Length) <> 0) Then
@@ -72,6 +72,12 @@ Public Class clsTriangulation
                             ' reject the ear.
                             halfSegLength = Math.Round(((yBV - yAU) + (y2Length * (xAU - xBV)) / x2Length) / (y1Length - (x1Length * y2Length) / x2Length), 4)
                             sAmount = Math.Round(((xAU - xBV) + (halfSegLength * x1Length)) / x2Length, 4)
+                            If (halfSegLength > 0 And halfSegLength < 1) AndAlso (sAmount >= 0 And sAmount <= 1) Then
+                                intTry = 0
+                            End If
+                        ElseIf nodupe(xAU, yAU, xBV, yBV, xCW, yCW) = True AndAlso x2Length = 0 AndAlso x1Length <> 0 AndAlso y2Length <> 0 Then
+                            halfSegLength = Math.Round((xBV - xAU) / x1Length, 4)
+                            sAmount = Math.Round(((yAU - yBV) + (halfSegLength * y1Length)) / y2Length, 4)
                             If (halfSegLength > 0 And halfSegLength < 1) AndAlso (sAmount >= 0 And sAmount <= 1) Then
                                 intTry = 0
                             End If
@@ -128,7 +134,7 @@ Public Class clsTriangulation
         Else
             ReDim Preserve aList(UBound(aList) + 1)
         End If
-        aList(UBound(aList)) = aTri
+        aList(UBound(aList)) = aTri.Clone()
     End Sub
 
     Private Sub RemovePoint(ByRef aPoints, ByVal point)
