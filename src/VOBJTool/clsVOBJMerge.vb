@@ -56,6 +56,7 @@ Public Class clsVOBJMerge
                 ' Read after RenumberColors, and added colours are numbered on from here. With 5
                 ' colours, the first two new ones get IDs 6 and 7.
                 ColorOffset = oV1.ColorCount
+                aColorMap = Nothing
                 If oV2.ColorCount > 0 Then
                     ReDim aColorMap(2, oV2.ColorCount - 1)
                     'Create a colour lookup table of rgb values, detect for existing colours and add new ones if not found.    
@@ -145,6 +146,7 @@ Public Class clsVOBJMerge
     Private Function getNewColor(ByVal OldColor As Integer) As Integer
         Dim ic, newC As Integer
         newC = 1
+        If aColorMap Is Nothing Then Return newC
         For ic = 0 To UBound(aColorMap, 2)
             If CStr(aColorMap(1, ic)) = CStr(OldColor) Then
                 newC = aColorMap(2, ic)
