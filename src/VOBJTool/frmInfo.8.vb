@@ -139,8 +139,12 @@ Partial Public Class frmInfo
             If iAnimTo >= 0 Then
                 ' To must be a valid point index. It may be below From only when Interval is
                 ' negative, which allows the downward range in the loop below.
-                If iAnimTo > oVOBJin.PointCount - 1 Or (iAnimTo < iAnimIter And iAnimToCntr >= 0) Then
+                If iAnimTo > oVOBJin.PointCount - 1 Or (iAnimTo < iAnimIter And iAnimToCntr >= 0) Or (iAnimTo > iAnimIter And iAnimToCntr < 0) Then
                     TextInputError(inAnimTo)
+                    bError = True
+                End If
+                If iAnimToCntr = 0 Then
+                    TextInputError(inAnimInterval)
                     bError = True
                 End If
 
@@ -361,6 +365,9 @@ Public Class Button
         MyBase.New(p_Value)
         Me.Behaviors.Add(BehaviorModels.Button.Default)
         Me.VisualModel = VisualModels.Header.Default
+        If p_click IsNot Nothing Then
+            AddHandler Click, p_click
+        End If
     End Sub
 
 #End Region
@@ -372,6 +379,7 @@ Public Class Button
 
     Public Overrides Sub OnClick(ByVal e As PositionEventArgs)
         MyBase.OnClick(e)
+        RaiseEvent Click(Me, e)
         Dim st As String = "Value of cell {0} is '{1}'"
 
         Dim iCol As Integer = e.Position.Column
