@@ -118,9 +118,11 @@ Partial Public Class frmMain
     End Sub
     Private Sub ToolTipAndEvents(ByVal fctrl As System.Windows.Forms.Control, ByVal sStr As String)
         ToolTip1.SetToolTip(fctrl, sStr)
-        ' Each call adds the hover and leave handlers again, while SetToolTip only replaces the
-        ' text. The handlers give the same result however often they run, so calling this on every
-        ' text change only changes the tooltip.
+        ' Each call removes and re-adds the hover and leave handlers, so a control keeps one of
+        ' each, while SetToolTip only replaces the text. Calling this on every text change
+        ' therefore only changes the tooltip.
+        RemoveHandler fctrl.MouseHover, AddressOf tooltip_MouseHover
+        RemoveHandler fctrl.MouseLeave, AddressOf tooltip_MouseLeave
         AddHandler fctrl.MouseHover, AddressOf tooltip_MouseHover
         AddHandler fctrl.MouseLeave, AddressOf tooltip_MouseLeave
     End Sub
