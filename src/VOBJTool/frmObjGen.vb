@@ -19,6 +19,8 @@ Public Class frmObjGen
     Private btnPreview As GButton
     Private btnQuit As GButton
     Private btnGo As GButton
+    Private sTopPicStream As IO.Stream
+    Private aPreviewFiles As New System.Collections.Generic.List(Of String)
 
     ''' <summary>
     ''' Rebuilds the page each time the form regains focus, for example after the processing dialog
@@ -192,7 +194,7 @@ Public Class frmObjGen
         grpColorSchema.Width = SplitContainer1.Panel2.Width
         grpOutput.Width = SplitContainer1.Panel2.Width
 
-        ColorSchema1.Checked = True
+        If iColorSchema = 0 Then ColorSchema1.Checked = True
         ' The header picture strip is 90 pixels high starting at Top 41, and every group below is
         ' pushed down by that amount. grpMain, for example, lands at 41 + 90 = 131, directly under
         ' the picture.
@@ -218,6 +220,15 @@ Public Class frmObjGen
     End Sub
     Private Sub frmObjGen_Resize(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Resize
         PositionFormControls()
+    End Sub
+    Private Sub frmObjGen_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles MyBase.FormClosed
+        For Each sFile As String In aPreviewFiles
+            Try
+                IO.File.Delete(sFile)
+            Catch ex As IO.IOException
+            End Try
+        Next
+        aPreviewFiles.Clear()
     End Sub
     ''' <summary>
     ''' The Switch arguments are late-bound Objects. The selected one gets white text and its
@@ -290,10 +301,14 @@ Public Class frmObjGen
     Private Sub btnPreview_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
         Dim sPreviewName As String
         Dim outfile As String
+        Dim sTempName As String
         sPreviewName = "Object Preview"
         ' GetTempFileName gives a unique name. The ".vobj" suffix makes this a separate path
         ' carrying the object file extension.
-        outfile = IO.Path.GetTempFileName() & ".vobj"
+        sTempName = IO.Path.GetTempFileName()
+        outfile = sTempName & ".vobj"
+        aPreviewFiles.Add(sTempName)
+        aPreviewFiles.Add(outfile)
         PrepareObjGenClass(outfile, sPreviewName, True)
         oObjGenCls.GenerateObject()
         LaunchVOBJViewer(outfile)
@@ -594,16 +609,23 @@ Public Class frmObjGen
         ikeyname = "VOBJTool.top_" & sObj & ".bmp"
         assemblyResources = System.Reflection.Assembly.GetExecutingAssembly()
         Dim s As IO.Stream = assemblyResources.GetManifestResourceStream(ikeyname)
+        Dim oldPic As System.Drawing.Image = TopPic.Image
+        Dim oldStream As IO.Stream = sTopPicStream
         TopPic.Image = System.Drawing.Image.FromStream(s)
+        sTopPicStream = s
+        If oldPic IsNot Nothing Then oldPic.Dispose()
+        If oldStream IsNot Nothing Then oldStream.Dispose()
         Formloaded = True
         Me.Refresh()
     End Sub
     ''' <summary>
-    ''' This may run again for the same control on each reconfigure. The hover handlers only switch
-    ''' cursors, so repeated registration changes nothing visible.
+    ''' This may run again for the same control on each reconfigure. Earlier hover handlers are
+    ''' removed first, so each control keeps a single registration.
     ''' </summary>
     Private Sub ToolTipAndEvents(ByVal fctrl As Control, ByVal sStr As String)
         ToolTip1.SetToolTip(fctrl, sStr)
+        RemoveHandler fctrl.MouseHover, AddressOf Me.tooltip_MouseHover
+        RemoveHandler fctrl.MouseLeave, AddressOf Me.tooltip_MouseLeave
         AddHandler fctrl.MouseHover, AddressOf Me.tooltip_MouseHover
         AddHandler fctrl.MouseLeave, AddressOf Me.tooltip_MouseLeave
     End Sub
