@@ -362,11 +362,13 @@ Public Class frmTools
     End Sub
 
     ''' <summary>
-    ''' Each call attaches a further pair of handlers. They only change the cursor, so repeated
-    ''' pairs have the same effect as one.
+    ''' Each call detaches any pair of handlers attached earlier before attaching a new pair, so a
+    ''' control holds at most one pair.
     ''' </summary>
     Private Sub ToolTipAndEvents(ByVal fctrl As Control, ByVal sStr As String)
         ToolTip1.SetToolTip(fctrl, sStr)
+        RemoveHandler fctrl.MouseHover, AddressOf tooltip_MouseHover
+        RemoveHandler fctrl.MouseLeave, AddressOf tooltip_MouseLeave
         AddHandler fctrl.MouseHover, AddressOf tooltip_MouseHover
         AddHandler fctrl.MouseLeave, AddressOf tooltip_MouseLeave
     End Sub
