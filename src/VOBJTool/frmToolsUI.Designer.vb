@@ -952,7 +952,7 @@ Partial Class frmTools
         Me.Percent.Name = "Percent"
         Me.Percent.Size = New System.Drawing.Size(58, 20)
         Me.Percent.TabIndex = 67
-        Me.Percent.Tag = "^((100)|(1[0-9][0-9])|([0-9][0-9])|([0-9]))$"
+        Me.Percent.Tag = "^((100)|([0-9][0-9])|([0-9]))$"
         Me.Percent.Text = "10"
         '
         'lblPercent
