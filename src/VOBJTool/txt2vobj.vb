@@ -194,9 +194,9 @@ Public Class Txt2Vobj
         '=======================================================
 
         If Not bErr Then
-            ' The Doubles are turned into text with the current culture, as are IsNumeric and CDbl
-            ' above. A comma decimal separator would clash with the comma field separator.
-            sOut = "Data " & sX & "," & sY & "," & sZ & vbCrLf
+            ' The Doubles are turned into text with the invariant culture, so the decimal separator
+            ' cannot clash with the comma field separator. IsNumeric and CDbl above use the current culture.
+            sOut = "Data " & sX.ToString(Globalization.CultureInfo.InvariantCulture) & "," & sY.ToString(Globalization.CultureInfo.InvariantCulture) & "," & sZ.ToString(Globalization.CultureInfo.InvariantCulture) & vbCrLf
         Else
             sOut = ""
         End If
