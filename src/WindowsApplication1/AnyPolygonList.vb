@@ -83,9 +83,9 @@ Public Class AnyPolygonList
         ReDim Preserve Me.Polygons(Me.Count)
         Me.Polygons(Me.Count) = New AnyPolygon
 
-        ' The ID is searched for as text followed by "|". It is added to the list and counted only
-        ' when that text is not already found.
-        If InStr(UsedCOlorsList, ColorID & "|", CompareMethod.Text) = 0 Then
+        ' The ID is searched for as a whole "|"-delimited entry. It is added to the list and counted only
+        ' when that entry is not already found.
+        If InStr("|" & UsedCOlorsList, "|" & ColorID & "|", CompareMethod.Text) = 0 Then
             Me.UsedCOlorsList = Me.UsedCOlorsList & ColorID & "|"
             Me.UsedColorsCount = Me.UsedColorsCount + 1
         End If
@@ -311,7 +311,7 @@ Public Class AnyPolygonList
         If lIgnored > 0 Then
             ' The loop walks backwards, so each removal only moves entries that were already
             ' checked. Every later entry moves down one slot field by field. The slot past the new
-            ' Count keeps its old data.
+            ' Count is then replaced by a fresh empty polygon.
             For lPolyCount = Me.Count - 1 To 0 Step -1
                 If Me.Polygons(lPolyCount).Ignore = 1 Then
                     If lPolyCount < (Me.Count - 1) Then
@@ -332,6 +332,7 @@ Public Class AnyPolygonList
                 End If
                 My.Application.DoEvents()
             Next lPolyCount
+            Me.Polygons(Me.Count) = New AnyPolygon
         End If
 
         Return InvalidPoly
@@ -343,9 +344,9 @@ Public Class AnyPolygonList
         Dim i As Integer
         Dim j As Integer
         Dim DotProd As Double
-        Dim RotX As Integer
-        Dim RotY As Integer
-        Dim RotZ As Integer
+        Dim RotX As Double
+        Dim RotY As Double
+        Dim RotZ As Double
         Dim Nor As Structures.Vertex
         Dim Angle As Double
         ' VecMath is declared as Object, so its members are bound at run time. A misspelt member
@@ -404,14 +405,20 @@ Public Class AnyPolygonList
                     NX1 = Me.Polygons(i).Coords(j).NX
                     NY1 = Me.Polygons(i).Coords(j).NY
                     NZ1 = Me.Polygons(i).Coords(j).NZ
-                    ' The results pass through Integer variables, so fractions are rounded off.
-                    ' The same rotated values then overwrite both the position and the normal.
+                    ' The results pass through Double variables, so fractions are kept.
+                    ' The position is then rotated the same way as the normal.
                     RotX = VecMath.CalcXTransRot(NX1, NY1, NZ1, Ang1, Ang2, 0, 1, 1, 1, 0)
                     RotY = VecMath.CalcYTransRot(NX1, NY1, NZ1, Ang1, Ang2, 0, 1, 1, 1, 0)
                     RotZ = VecMath.CalcZTransRot(NX1, NY1, NZ1, Ang1, Ang2, 0, 1, 1, 1, 0)
                     Me.Polygons(i).Coords(j).NX = RotX
                     Me.Polygons(i).Coords(j).NY = RotY
                     Me.Polygons(i).Coords(j).NZ = RotZ
+                    NX1 = Me.Polygons(i).Coords(j).X
+                    NY1 = Me.Polygons(i).Coords(j).Y
+                    NZ1 = Me.Polygons(i).Coords(j).Z
+                    RotX = VecMath.CalcXTransRot(NX1, NY1, NZ1, Ang1, Ang2, 0, 1, 1, 1, 0)
+                    RotY = VecMath.CalcYTransRot(NX1, NY1, NZ1, Ang1, Ang2, 0, 1, 1, 1, 0)
+                    RotZ = VecMath.CalcZTransRot(NX1, NY1, NZ1, Ang1, Ang2, 0, 1, 1, 1, 0)
                     Me.Polygons(i).Coords(j).X = RotX
                     Me.Polygons(i).Coords(j).Y = RotY
                     Me.Polygons(i).Coords(j).Z = RotZ
@@ -500,7 +507,7 @@ Public Class AnyPolygonList
         Dim sDbg As String
 
         bFile = True
-        If Not oDmp Then oDmp = Nothing
+        If IsNumeric(oDmp) AndAlso Not oDmp Then oDmp = Nothing
         If oDmp Is Nothing Then bFile = False
 
         sDbg = ""
