@@ -227,8 +227,8 @@ Public Class ConvertToVOBJ
 
     Public Sub ObjectColorSet()
 
-        If Count = 0 Then
-            'First Instance - Describes and sets the the background color.
+        If Count = 0 Or NewFilePerObj = 1 Then
+            'First Instance, or a new file per object - Describes and sets the color collection for the object.
             If NewFilePerObj = 1 Then
                 oColors = Objects(Count).Colors
             Else
@@ -609,7 +609,7 @@ Public Class ConvertToVOBJ
         End If
 
         'Begin - Debug Dump - Full
-        If ProgSettings.DebuggingEnabled Then DebugDump(-1)
+        If ProgSettings.DebuggingEnabled Then DebugDump(-2)
         'End - Debug Dump - Full
 
     End Sub
