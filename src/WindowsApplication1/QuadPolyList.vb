@@ -41,7 +41,7 @@ Public Class QuadPolyList
 
         ' The colour list starts as Nothing, which InStr treats as empty, so the first colour is
         ' always counted. After colours 3 and 7 it reads "3|7|".
-        If InStr(UsedCOlorsList, CStr(Color) & "|") = 0 Then
+        If InStr("|" & UsedCOlorsList, "|" & CStr(Color) & "|") = 0 Then
             UsedCOlorsList &= CStr(Color) & "|"
             UsedColorsCount += 1
         End If
