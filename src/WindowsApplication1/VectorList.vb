@@ -235,7 +235,7 @@ Public Class VectorList
 
         ' Check if the object is too small
         If MinSize < 100 And MinSize <> 0 Then
-            factor = 100 / MinSize
+            factor = factor * (100 / MinSize)
             factor = Math.Round(factor, 4)
         End If
         If factor <> 1 Then Scale(factor, factor, factor)
