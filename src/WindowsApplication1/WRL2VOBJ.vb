@@ -476,6 +476,13 @@ Public Class WRL2VOBJ
                 sType = tA(0)
                 sTemp = tA(1)
 
+                ' Text after ";" on a data line is an inline note; it joins sHead and leaves the
+                ' numeric fields.
+                If (sType = "D" Or sType = "I" Or sType = "T" Or sType = "V") And InStr(sTemp, ";") > 0 Then
+                    sHead = sHead & Mid(sTemp, InStr(sTemp, ";")) & vbNewLine
+                    sTemp = Left(sTemp, InStr(sTemp, ";") - 1)
+                End If
+
                 bSkipLine = False
 
                 If sType = "C" Then
@@ -495,10 +502,10 @@ Public Class WRL2VOBJ
                         bVertexColors = True
                     End If
 
-                    ' An unnamed point list starts a new object only when it follows nothing or a
-                    ' face line. This mirrors the first-pass rule at the point list, and keeps
-                    ' consecutive D lines in one object.
-                    If Not bVertexColors And sType <> "C" And sType <> sLastType And sType = "D" And (sLastType = "" Or sLastType = "P") Then
+                    ' An unnamed point list starts a new object only when it follows nothing or the
+                    ' current object already has faces. This mirrors the first-pass rule at the
+                    ' point list, and keeps consecutive D lines in one object.
+                    If Not bVertexColors And sType <> "C" And sType <> sLastType And sType = "D" AndAlso (sLastType = "" OrElse oConv.Objects(oConv.Count - 1).Polygons.Count > 0) Then
                         objn = "Object #" & oConv.Count
                         bVertexColors = True
                     End If
@@ -591,11 +598,11 @@ Public Class WRL2VOBJ
 
                         Case "L"
                             vA = Split(sTemp, ",")
-                            oConv.SetObjectTranslation(vA(0), vA(1), vA(2), vA(3))
+                            oConv.SetObjectTranslation(oConv.Count - 1, vA(1), vA(2), vA(3))
 
                         Case "R"
                             vA = Split(sTemp, ",")
-                            oConv.SetObjectRotation(vA(0), vA(1), vA(2), vA(3))
+                            oConv.SetObjectRotation(oConv.Count - 1, vA(1), vA(2), vA(3))
 
                         Case "V"
                             vA = Split(sTemp, ",")
@@ -811,7 +818,7 @@ PROC_ERR:
                     s3 = Left(s2, p3 - 1)
                     s2 = Right(s2, Len(s2) - p3 + 1)
 
-                    s3 = Replace(s3, vbNewLine, " ", , -1, vbTextCompare)
+                    s3 = Replace(s3, vbNewLine, ",", , -1, vbTextCompare)
                     s3 = Replace(s3, "[", "[" & vbNewLine, , -1, vbTextCompare)
 
                     Do Until InStr(s3, ",", vbTextCompare) <= 0
