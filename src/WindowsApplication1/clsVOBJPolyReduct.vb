@@ -12,11 +12,11 @@ Public Class clsVOBJPolyReduct
     ''' </summary>
     Private oV                  ' vobj class
 
-    Public Property VOBJ() As Integer
+    Public Property VOBJ() As Object
         Get
             VOBJ = oV
         End Get
-        Set(ByVal value As Integer)
+        Set(ByVal value As Object)
             oV = value
         End Set
     End Property
@@ -226,9 +226,10 @@ Public Class clsVOBJPolyReduct
                             pntindex = -1
                             For m = 1 To 4
                                 For n = 1 To 4
-                                    ' This matches only when both faces list the shared edge with
-                                    ' its points in the same order.
-                                    If localdiag(m, 1) = pntdiff(n, 1) And localdiag(m, 2) = pntdiff(n, 2) Then
+                                    ' This matches when both faces list the shared edge with its
+                                    ' points in the same or in the opposite order.
+                                    If (localdiag(m, 1) = pntdiff(n, 1) And localdiag(m, 2) = pntdiff(n, 2)) Or
+                                        (localdiag(m, 1) = pntdiff(n, 2) And localdiag(m, 2) = pntdiff(n, 1)) Then
                                         minpntindex = m
                                         pntindex = n
                                         Exit For
@@ -270,7 +271,7 @@ Public Class clsVOBJPolyReduct
                                 End If
                             End If
                         End If
-                        If bRep = True Then
+                        If bRep = True And poscount < dx Then
                             ' Face i takes the merged points and keeps its earlier rank, because
                             ' it is not re-sorted.
                             oV.UpdatePolygonPoints(pntarray(0, i), x1, y1, x2, y2)
@@ -279,7 +280,7 @@ Public Class clsVOBJPolyReduct
                             poscount = poscount + 1
                         End If
                         ' This is checked only after a neighbour was found. With dx 0, the loop
-                        ' ends at the first such face, after at most one merge.
+                        ' ends at the first such face, without any merge.
                         If poscount >= dx Then
                             Exit For
                         End If
