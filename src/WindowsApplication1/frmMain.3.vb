@@ -161,7 +161,7 @@ Partial Public Class frmMain
         Else
             OpenFileDialog2.FileName = ""
         End If
-        OpenFileDialog1.CheckFileExists = True
+        OpenFileDialog2.CheckFileExists = True
         OpenFileDialog2.Filter = "3D Vector Object|*.VOBJ|3D Ball Object|*.OBJ|All Files|*.*"
         Dim tmp As Integer = OpenFileDialog2.ShowDialog()
         ' Leaving here on Cancel or Abort also skips ValidateForm.
