@@ -22,10 +22,10 @@ Public Class frmObjGen
     ''' </summary>
     Private Formloaded As Boolean = False
 
-    Private Sub frmObjGen_Activated(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Activated
-        ' Each activation, including the return from the processing form, reloads every field from
-        ' the settings arrays for the selected shape.
-        If Formloaded Then
+    Private Sub frmObjGen_Activated(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.VisibleChanged
+        ' Each time the form is shown, including the return from the processing form, every field
+        ' is reloaded from the settings arrays for the selected shape.
+        If Formloaded And Me.Visible Then
             'Call user function to update input data, etc. for current settings
             'Updates input forms with specific settings and adjusts layout to selected function
             Call ConfigureObjectGenPage(ProgSettings.sSelObj)
@@ -295,13 +295,16 @@ Public Class frmObjGen
         sBuild = "Object Preview"
         ' GetTempFileName creates an empty .tmp file and returns its path. Appending ".vobj" gives
         ' a new name such as "...\tmp3F2.tmp.vobj" for the preview output.
-        sOut = System.IO.Path.GetTempFileName & ".vobj"
+        Dim sTmp As String
+        sTmp = System.IO.Path.GetTempFileName
+        sOut = sTmp & ".vobj"
 
         ' Preview neither saves settings nor goes through frmProcessing. It generates directly and
         ' passes ForceOverwrite.
         PrepareObjGenClass(sOut, sBuild, True)
 
         oObjGenCls.GenerateObject()
+        System.IO.File.Delete(sTmp)
         LaunchVOBJViewer(sOut)
     End Sub
 
@@ -525,7 +528,8 @@ Public Class frmObjGen
 
         ' Formloaded is cleared while the fields are reset and refilled. This keeps the
         ' TextChanged handlers from running ValidateForm, and keeps selection and activation
-        ' events from re-entering this method. It is set back to True at the end.
+        ' events from re-entering this method. It is set back to True at the end, and the form
+        ' is then validated.
         Formloaded = False
         For iCtrl = 0 To Me.grpFields.Controls.Count - 1
             Select Case grpFields.Controls(iCtrl).GetType.ToString
@@ -574,8 +578,8 @@ Public Class frmObjGen
                 If InStr(1, sLabels(iRow), ":") > 0 Then
                     ' The label entry has the form prompt:tooltip and is split at the first colon,
                     ' so "Width:Size along X" gives prompt "Width" and tooltip "Size along X".
-                    ' Without a colon the whole entry is the prompt, and the label keeps any
-                    ' tooltip set earlier.
+                    ' Without a colon the whole entry is the prompt, and the label's tooltip is
+                    ' cleared.
                     sPrompt = Strings.Left(sLabels(iRow), InStr(1, sLabels(iRow), ":") - 1)
                     sDefault = Strings.Right(sLabels(iRow), Len(sLabels(iRow)) - InStr(1, sLabels(iRow), ":"))
                 Else
@@ -605,7 +609,8 @@ Public Class frmObjGen
                 lbl.Visible = True
                 Select Case sDefault
                     Case ""
-                        'No new tooltip - retain old one
+                        'No new tooltip - clear the one from the previous shape
+                        ToolTip1.SetToolTip(lbl, "")
                     Case Else
                         ToolTipAndEvents(lbl, sDefault)
                 End Select
@@ -692,10 +697,16 @@ Public Class frmObjGen
         Dim myAssembly As System.Reflection.Assembly
         myAssembly = System.Reflection.Assembly.GetExecutingAssembly()
         Dim receiveStream As System.IO.Stream
+        Dim oldImage As Image = TopPic.Image
         receiveStream = myAssembly.GetManifestResourceStream(sPicName)
-        TopPic.Image = Image.FromStream(receiveStream)
+        Using srcImage As Image = Image.FromStream(receiveStream)
+            TopPic.Image = New Bitmap(srcImage)
+        End Using
+        receiveStream.Dispose()
+        If oldImage IsNot Nothing Then oldImage.Dispose()
 
         Formloaded = True
+        Call ValidateForm()
         Me.Refresh()
     End Sub
 
@@ -733,8 +744,8 @@ Public Class frmObjGen
         If Formloaded Then
             For iCtrl = 0 To Me.SplitContainer1.Panel2.Controls.Count - 1
                 o = Me.SplitContainer1.Panel2.Controls(iCtrl)
-                ' Re-checks every visible box on any text change, and enables Go only if all of
-                ' them pass.
+                ' Re-checks every visible box on any text change, and enables Go and Preview only
+                ' if all of them pass.
                 For iCtrlCount = 0 To o.Controls.Count - 1
                     ctlType = o.Controls.Item(iCtrlCount).GetType
                     If LCase(ctlType.ToString) = LCase("System.Windows.Forms.Textbox") Then
@@ -757,6 +768,7 @@ Public Class frmObjGen
             Else
                 btnGo.Enabled = True
             End If
+            btnPreview.Enabled = btnGo.Enabled
         End If
     End Sub
 
