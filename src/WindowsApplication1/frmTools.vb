@@ -13,6 +13,8 @@ Public Class frmTools
     Dim btnClose As GButton
     Dim btnQuit As GButton
     Dim btnGo As GButton
+    Dim fntSwitchBold As Font
+    Dim fntSwitchRegular As Font
 
     Private Sub frmTools_Activated(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Activated
         ' Formloaded keeps Activated from configuring the page before Load has built it.
@@ -252,12 +254,11 @@ Public Class frmTools
             ' state they already had.
             If Not (Strings.Left(sObj, 3) = "GVO") And Not (Strings.Left(sObj, 3) = "TXT") And Not (Strings.Left(sObj, 3) = "RAW") Then
                 grpSwitch.Visible = True
-                ' Every run of this method forces AutoScale back to Off and shows Scale Factor
-                ' again. Activated calls this method too, so the AutoScale choice is reset
-                ' whenever the form regains focus, for any tool that shows the switch group.
-                AutoScaleOff.Checked = True
-                ScaleFactor.Visible = True
-                lblScaleFactor.Visible = True
+                ' AutoScale keeps its current choice; Off is set only when On is not checked.
+                ' Scale Factor is shown only while AutoScale is Off.
+                If Not AutoScaleOn.Checked Then AutoScaleOff.Checked = True
+                ScaleFactor.Visible = Not AutoScaleOn.Checked
+                lblScaleFactor.Visible = Not AutoScaleOn.Checked
             End If
         End If
         ' Sets the input filter, extension and help page per tool. SaveFileDialog1.DefaultExt is
@@ -316,11 +317,13 @@ Public Class frmTools
         Me.Refresh()
     End Sub
     ''' <summary>
-    ''' Handlers are added on every call and never removed. In1 and Out pass through here on every
-    ''' text change, so their hover handlers build up.
+    ''' Handlers are removed before being added, so In1 and Out, which pass through here on every
+    ''' text change, keep one hover and one leave handler each.
     ''' </summary>
     Private Sub ToolTipAndEvents(ByVal fctrl As Control, ByVal sStr As String)
         ToolTip1.SetToolTip(fctrl, sStr)
+        RemoveHandler fctrl.MouseHover, AddressOf tooltip_MouseHover
+        RemoveHandler fctrl.MouseLeave, AddressOf tooltip_MouseLeave
         AddHandler fctrl.MouseHover, AddressOf tooltip_MouseHover
         AddHandler fctrl.MouseLeave, AddressOf tooltip_MouseLeave
     End Sub
@@ -334,14 +337,16 @@ Public Class frmTools
 
     ''' <summary>
     ''' isOn = 1 means On; any other value means Off. The parameters are late-bound, so any control
-    ''' with BackColor, ForeColor and Font works. New Font objects are created on every call.
+    ''' with BackColor, ForeColor and Font works. The two switch fonts are created once and reused.
     ''' </summary>
     Public Sub SetSwitch(ByRef OnSwitch As Object, ByRef OffSwitch As Object, ByVal isOn As Integer)
         ' Turns flip switch to SwitchOn = Green
         ' Turns flip switch to SwitchOff = Red
         Dim b, bo As Object
-        b = New Font(Me.Font, FontStyle.Bold)
-        bo = New Font(Me.Font, FontStyle.Regular)
+        If fntSwitchBold Is Nothing Then fntSwitchBold = New Font(Me.Font, FontStyle.Bold)
+        If fntSwitchRegular Is Nothing Then fntSwitchRegular = New Font(Me.Font, FontStyle.Regular)
+        b = fntSwitchBold
+        bo = fntSwitchRegular
         If isOn = 1 Then
             ' ON
             OnSwitch.BackColor = Color.LimeGreen
