@@ -779,7 +779,7 @@ Partial Class frmTools
         Me.Shadow.Name = "Shadow"
         Me.Shadow.Size = New System.Drawing.Size(58, 20)
         Me.Shadow.TabIndex = 116
-        Me.Shadow.Tag = "^((100)|(1[0-9][0-9])|([0-9][0-9])|([0-9]))$"
+        Me.Shadow.Tag = "^((100)|([0-9][0-9])|([0-9]))$"
         Me.Shadow.Text = "10"
         '
         'Alpha
