@@ -286,11 +286,14 @@ Public Class AnyPolygonList
                         Next
                     End If
                     ' The array is not shrunk, so slots from Count upward still hold earlier
-                    ' contents, and Polygons(Count) is no longer a fresh AnyPolygon.
+                    ' contents.
                     Count = Count - 1
                 End If
                 My.Application.DoEvents()
             Next
+            ' The spare slot at Count shared its arrays with the last polygon; a fresh one keeps
+            ' the next Add from writing into that polygon.
+            Polygons(Count) = New AnyPolygon
         End If
         AddCoordsFromVectorList = sMsg
     End Function
