@@ -223,15 +223,19 @@ Partial Public Class frmMain
 
     End Sub
 
+    Dim fntSwitchBold As Font
+    Dim fntSwitchRegular As Font
     ''' <summary>
     ''' The switches are late-bound, so any control with BackColor, ForeColor and Font works. Only
     ''' isOn = 1 highlights the On switch; any other value highlights Off.
     ''' </summary>
     Sub SetSwitch(ByRef OnSwitch As Object, ByRef OffSwitch As Object, ByVal isOn As Integer)
 
-        ' Both fonts are created on every call, whichever branch runs.
-        Dim fontBold As Font = New Font(Me.Font, FontStyle.Bold)
-        Dim fontRegular As Font = New Font(Me.Font, FontStyle.Regular)
+        ' Both fonts are created once and reused on every call.
+        If fntSwitchBold Is Nothing Then fntSwitchBold = New Font(Me.Font, FontStyle.Bold)
+        If fntSwitchRegular Is Nothing Then fntSwitchRegular = New Font(Me.Font, FontStyle.Regular)
+        Dim fontBold As Font = fntSwitchBold
+        Dim fontRegular As Font = fntSwitchRegular
 
         If isOn = 1 Then
 
@@ -539,7 +543,7 @@ Partial Public Class frmMain
         Else
             OpenFileDialog2.FileName = ""
         End If
-        OpenFileDialog1.CheckFileExists = True
+        OpenFileDialog2.CheckFileExists = True
         OpenFileDialog2.Filter = "3D Vector Object|*.VOBJ|3D Ball Object|*.OBJ|All Files|*.*"
         Dim iRes As Integer = OpenFileDialog2.ShowDialog
         ' Cancel (2) and Abort (3) leave In2 unchanged.
