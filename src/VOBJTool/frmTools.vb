@@ -11,6 +11,8 @@ Public Class frmTools
     Dim btnClose As GButton
     Dim btnQuit As GButton
     Dim btnGo As GButton
+    Dim fntSwitchBold As Font
+    Dim fntSwitchRegular As Font
     Dim Formloaded As Boolean = False
     Public iColorSchema As Integer
  
@@ -382,12 +384,15 @@ Public Class frmTools
     End Sub
     ''' <summary>
     ''' An isOn of 1 shows the on state; any other value shows off. Both switches are late-bound, so
-    ''' any control with BackColor, ForeColor and Font works.
+    ''' any control with BackColor, ForeColor and Font works. The two switch fonts are created once
+    ''' and reused.
     ''' </summary>
     Public Sub SetSwitch(ByRef OnSwitch As Object, ByRef OffSwitch As Object, ByVal isOn As Integer)
         Dim FontBold, FontRegular As Object
-        FontBold = New Font(Me.Font, FontStyle.Bold)
-        FontRegular = New Font(Me.Font, FontStyle.Regular)
+        If fntSwitchBold Is Nothing Then fntSwitchBold = New Font(Me.Font, FontStyle.Bold)
+        If fntSwitchRegular Is Nothing Then fntSwitchRegular = New Font(Me.Font, FontStyle.Regular)
+        FontBold = fntSwitchBold
+        FontRegular = fntSwitchRegular
         If isOn = 1 Then
             OnSwitch.BackColor = Color.LimeGreen
             OnSwitch.ForeColor = Color.White
