@@ -20,15 +20,16 @@ Public Class frmObjGen
     Private btnQuit As GButton
     Private btnGo As GButton
     Private sTopPicStream As IO.Stream
+    Private fntSwitchBold As System.Drawing.Font
+    Private fntSwitchRegular As System.Drawing.Font
     Private aPreviewFiles As New System.Collections.Generic.List(Of String)
 
     ''' <summary>
-    ''' Rebuilds the page each time the form regains focus, for example after the processing dialog
-    ''' or the viewer, rewriting every field from aSysObjCustom. It is skipped until Formloaded is
-    ''' set.
+    ''' Rebuilds the page each time the form is shown again, for example after the processing
+    ''' dialog, rewriting every field from aSysObjCustom. It is skipped until Formloaded is set.
     ''' </summary>
-    Private Sub frmObjGen_Activated(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Activated
-        If Formloaded = True Then
+    Private Sub frmObjGen_VisibleChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.VisibleChanged
+        If Formloaded = True And Me.Visible Then
             ConfigureObjectGenPage(sSelObj)
         End If
     End Sub
@@ -208,8 +209,8 @@ Public Class frmObjGen
         grpColorMinMax.Top = 200 + axtra
         grpColorSchema.Top = 271 + axtra
         grpOutput.Top = 312 + axtra
-        ' Arms the Activated, SelectionChanged and validation handlers. This runs on every resize
-        ' as well as on load.
+        ' Arms the VisibleChanged, SelectionChanged and validation handlers. This runs on every
+        ' resize as well as on load.
         Formloaded = True
         TopPic.Top = 41
         TopPic.Height = axtra
@@ -236,8 +237,10 @@ Public Class frmObjGen
     ''' even outside 1 to 4, where nothing is highlighted.
     ''' </summary>
     Public Sub SetSwitch(ByRef Switch1 As Object, ByRef Switch2 As Object, ByRef Switch3 As Object, ByRef Switch4 As Object, ByVal whichOn As Integer)
-        Dim noswitchActive As New System.Drawing.Font(Me.Font, FontStyle.Bold)
-        Dim noswitchinActive As New System.Drawing.Font(Me.Font, FontStyle.Regular)
+        If fntSwitchBold Is Nothing Then fntSwitchBold = New System.Drawing.Font(Me.Font, FontStyle.Bold)
+        If fntSwitchRegular Is Nothing Then fntSwitchRegular = New System.Drawing.Font(Me.Font, FontStyle.Regular)
+        Dim noswitchActive As System.Drawing.Font = fntSwitchBold
+        Dim noswitchinActive As System.Drawing.Font = fntSwitchRegular
 
         'ResetToNormal
         Switch1.ForeColor = Color.Black
@@ -454,8 +457,9 @@ Public Class frmObjGen
         Dim aachar As String
         Dim assemblyResources As System.Reflection.Assembly
         ' Formloaded stays False while the fields are rewritten. This keeps the TextChanged
-        ' validation and the Activated and SelectionChanged handlers from rerunning this method or
-        ' judging half-filled inputs. It is set back to True at the end.
+        ' validation and the VisibleChanged and SelectionChanged handlers from rerunning this
+        ' method or judging half-filled inputs. It is set back to True at the end, and the form is
+        ' then validated.
         Formloaded = False
         For i = 0 To grpFields.Controls.Count - 1
             stype = grpFields.Controls.Item(i).GetType
@@ -492,7 +496,7 @@ Public Class frmObjGen
             If Trim(setinputs(i)) <> "" Then
                 ' A label spec of the form "Text:Tip" is split at the first colon, so
                 ' "Radius:Outer radius" shows "Radius" with the tooltip "Outer radius". Without a
-                ' colon the whole spec is the label and no tooltip is added.
+                ' colon the whole spec is the label and its tooltip is cleared.
                 If InStr(1, setlabels(i), ":", CompareMethod.Text) > 0 Then
                     ardlabels = Strings.Left(setlabels(i), InStr(1, setlabels(i), ":", CompareMethod.Text) - 1)
                     aincontrols = Strings.Right(setlabels(i), Len(setlabels(i)) - InStr(1, setlabels(i), ":", CompareMethod.Text))
@@ -521,7 +525,8 @@ Public Class frmObjGen
                 lblptAslbl.Visible = True
                 If aincontrols <> "" Then
                     ToolTipAndEvents(lblptAslbl, aincontrols)
-
+                Else
+                    ToolTip1.SetToolTip(lblptAslbl, "")
                 End If
 
             End If
@@ -616,6 +621,7 @@ Public Class frmObjGen
         If oldPic IsNot Nothing Then oldPic.Dispose()
         If oldStream IsNot Nothing Then oldStream.Dispose()
         Formloaded = True
+        Call ValidateForm()
         Me.Refresh()
     End Sub
     ''' <summary>
@@ -653,8 +659,8 @@ Public Class frmObjGen
         Dim iicontrol As Object
         Dim stype As Object
 
-        ' Skipped while Formloaded is False, so values written during reconfiguration are first
-        ' checked on the next text change or output dialog.
+        ' Skipped while Formloaded is False, so values written during reconfiguration are checked
+        ' once it ends.
         If Formloaded = True Then
             For i = 0 To SplitContainer1.Panel2.Controls.Count - 1
                 control = SplitContainer1.Panel2.Controls.Item(i)
@@ -676,7 +682,7 @@ Public Class frmObjGen
     End Sub
     ''' <summary>
     ''' Column 0 holds the lowercased key and column 1 the display name. The key becomes the global
-    ''' selection used by Go, Preview and Activated.
+    ''' selection used by Go, Preview and VisibleChanged.
     ''' </summary>
     Private Sub SelObj_SelectionChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles SelObj.SelectionChanged
         ' Mono also raises SelectionChanged while the form disposes the grid.
