@@ -301,6 +301,12 @@ Public Class WRL2VOBJ
                 octemp = tstr(0)
                 vstr1 = tstr(1)
                 newpoly2 = False
+                ' Text after ";" on a point, colour, transparency or colour value record is an
+                ' inline comment; it joins rstr and leaves the numeric fields.
+                If (octemp = "D" Or octemp = "I" Or octemp = "T" Or octemp = "V") And InStr(vstr1, ";") > 0 Then
+                    rstr = rstr & Mid(vstr1, InStr(vstr1, ";")) & vbNewLine
+                    vstr1 = Left(vstr1, InStr(vstr1, ";") - 1)
+                End If
                 ' Comment text piles up in rstr and is attached to the next point, face or colour
                 ' that is added.
                 If octemp = "C" Then
@@ -541,7 +547,8 @@ Public Class WRL2VOBJ
     End Function
     ''' <summary>
     ''' Puts each comma-separated entry of a point or colour list on its own line, so that every
-    ''' line in the first pass holds one "x y z" triple.
+    ''' line in the first pass holds one "x y z" triple. A line break separates entries as a comma
+    ''' does.
     ''' </summary>
     Private Function WRLSection2(sStr As String, Name As String) As String
         Dim k1, pos1, pos2 As Integer
@@ -556,7 +563,7 @@ Public Class WRL2VOBJ
                 If pos2 > 0 Then
                     part21 = Left(part2, pos2 - 1)
                     part3 = Right(part2, Len(part2) - pos2 + 1)
-                    part21 = Replace(part21, vbNewLine, " ")
+                    part21 = Replace(part21, vbNewLine, ",")
                     part21 = Replace(part21, "[", "[" & vbNewLine)
                     Do Until Not InStr(part21, ",") > 0
                         part21 = Replace(part21, ",", vbNewLine)
