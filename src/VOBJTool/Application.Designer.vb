@@ -14,6 +14,9 @@ Namespace My
 
         <Global.System.Diagnostics.DebuggerStepThroughAttribute()> _
         Protected Overrides Sub OnCreateMainForm()
+            ' The object files, the field patterns and the converters' inputs all use "." as the
+            ' decimal separator, so numbers are read and written in the invariant culture.
+            System.Threading.Thread.CurrentThread.CurrentCulture = System.Globalization.CultureInfo.InvariantCulture
             Me.MainForm = Global.VOBJTool.frmMain
         End Sub
     End Class
