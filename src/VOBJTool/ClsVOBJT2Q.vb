@@ -13,11 +13,11 @@ Public Class ClsVOBJT2Q
     'Clase que Maneja la informaicon del VOBJECT
     Private oV
 
-    Public Property VOBJ() As Integer
+    Public Property VOBJ() As Object
         Get
             VOBJ = oV
         End Get
-        Set(ByVal Value As Integer)
+        Set(ByVal Value As Object)
             oV = Value
         End Set
     End Property
