@@ -111,6 +111,30 @@ Public Class ObjGenTests
             f.grpFields.Controls("Inp3").Text = ""
             Assert.False(f.Controls("btnGo").Enabled)
             Assert.False(f.Controls("btnPreview").Enabled)
+            ' the next object's page, with a usable stored output, is checked afresh when it is built
+            For i As Integer = 0 To 13
+                If Split(ProgSettings.aObjGrid(i), "|")(0).Trim().ToLower() = "cube" Then
+                    Dim a() As String = Split(ProgSettings.aSysObjCustom(i), "|")
+                    a(16) = f.Out.Text
+                    ProgSettings.aSysObjCustom(i) = Join(a, "|")
+                End If
+            Next
+            For Each r As DataGridViewRow In f.SelObj.Rows
+                If CStr(r.Cells(0).Value) = "cube" Then f.SelObj.CurrentCell = r.Cells(1)
+            Next
+            Assert.True(f.Controls("btnGo").Enabled)
+        Finally
+            f.Dispose()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub ChosenColourSchemaStaysWhenTheFormIsResized()
+        Dim f As frmObjGen = OpenOn("sphere")
+        Try
+            f.ColorSchema3.Checked = True
+            f.Width += 20
+            Assert.Equal(3, f.iColorSchema)
         Finally
             f.Dispose()
         End Try

@@ -287,6 +287,37 @@ Public Class ToolsTests
         Dim sIn As String = Input("none.plg", "this is no object" & vbLf)
         Assert.Contains("No Render386 object found", RunTool("PLG2VOBJ", sIn, OutFor(sIn)))
         Assert.False(File.Exists(OutFor(sIn)))
+        ' a vertex before any ModelBegin has no object to go to
+        sIn = Input("bad.rwx", "Vertex 0 0 0" & vbLf & "ModelBegin" & vbLf)
+        Assert.Contains("Conversion failed", RunTool("RWX2VOBJ", sIn, OutFor(sIn)))
+        Assert.False(File.Exists(OutFor(sIn)))
+    End Sub
+
+    <Fact>
+    Public Sub Wrl2VobjKeepsEveryPointOfCommentedOrCommaLessPointLists()
+        Dim sShape As String = "Shape {{" & vbLf & "geometry IndexedFaceSet {{" & vbLf & "coord Coordinate {{" & vbLf & "point [" & vbLf & "{0}" & vbLf & "]" & vbLf & "}}" & vbLf &
+            "coordIndex [ 0, 1, 2, 3, -1 ]" & vbLf & "}}" & vbLf & "}}" & vbLf
+        For Each sPoints As String In {"0 0 0,  # first" & vbLf & "100 0 0," & vbLf & "100 100 0," & vbLf & "0 100 0", "0 0 0" & vbLf & "100 0 0" & vbLf & "100 100 0" & vbLf & "0 100 0"}
+            Dim sIn As String = Input("list.wrl", "#VRML V2.0 utf8" & vbLf & String.Format(sShape, sPoints))
+            RunTool("WRL2VOBJ", sIn, OutFor(sIn))
+            Assert.Equal({"0,0,0", "100,0,0", "100,100,0", "0,100,0"}, Points(OutFor(sIn)))
+            Assert.Single(Faces(OutFor(sIn)))
+        Next
+    End Sub
+
+    <Fact>
+    Public Sub AutoScaleShrinksALongObjectBeforeWideningItsSmallestSide()
+        Dim sIn As String = Input("long.obj", "v 0 0 0" & vbLf & "v 20000 0 0" & vbLf & "v 20000 100 100" & vbLf & "v 0 100 100" & vbLf & "f 1 2 3 4" & vbLf)
+        RunTool("OBJ2VOBJ", sIn, OutFor(sIn), Sub(ft) ft.AutoScaleOn.Checked = True)
+        ' 10000 / 20000 = 0.5, then the 50 left of the smallest side needs 250 / 50 = 5: 2.5 in all
+        Assert.Equal({"0,0,0", "50000,0,0", "50000,250,250", "0,250,250"}, Points(OutFor(sIn)))
+    End Sub
+
+    <Fact>
+    Public Sub Gvo2VobjKeepsTheFractionOfAScaledPoint()
+        Dim sIn As String = Input("tri.gvo")
+        RunTool("GVO2VOBJ", sIn, OutFor(sIn), Sub(ft) ft.ScaleFactor.Text = "0.125")
+        Assert.Equal({"0,0,0", "12.5,0,0", "0,12.5,0"}, Points(OutFor(sIn)))
     End Sub
 
 End Class

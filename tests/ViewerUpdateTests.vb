@@ -41,6 +41,11 @@ Public Class ViewerUpdateTests
         ProgSettings.UpdateCheckURL = ServeOnce("<html>not a version file</html>")
         Assert.Equal(-1, CheckForProgramUpdates())
 
+        'Parts are compared one by one, so 1.3 is newer than 1.2.10
+        ProgSettings.VersionNumber = "1.2.10"
+        ProgSettings.UpdateCheckURL = ServeOnce("1.3" & vbCrLf & "New build" & vbCrLf & "http://127.0.0.1/VOBJTool.exe" & vbCrLf)
+        Assert.Equal(1, CheckForProgramUpdates())
+
         'No server: a port that was free a moment ago
         Dim oListener As New TcpListener(IPAddress.Loopback, 0)
         oListener.Start()
