@@ -65,6 +65,7 @@ Public Class ViewerUpdateTests
 
         'Find the started viewer by its command line: mono, the temp exe, the mesh file, "f"
         Dim aArgs() As String = Nothing
+        Dim sName As String = ""
         For Each p As Process In Process.GetProcesses()
             Dim sCmdLine As String = ""
             Try
@@ -73,6 +74,7 @@ Public Class ViewerUpdateTests
             End Try
             If sCmdLine.Contains(sMesh) Then
                 aArgs = sCmdLine.TrimEnd(Chr(0)).Split(Chr(0))
+                sName = AssemblyName.GetAssemblyName(aArgs(aArgs.Length - 3)).Name
                 p.Kill()
                 p.WaitForExit(5000)
             End If
@@ -82,8 +84,13 @@ Public Class ViewerUpdateTests
         Assert.NotNull(aArgs)
         Dim sExe As String = aArgs(aArgs.Length - 3)
         Assert.Equal({sMesh, "f"}, {aArgs(aArgs.Length - 2), aArgs(aArgs.Length - 1)})
-        Assert.Equal("vobjvwr", AssemblyName.GetAssemblyName(sExe).Name)
-        File.Delete(sExe)
+        Assert.Equal("vobjvwr", sName)
+        'the temp exe is deleted once the viewer has exited
+        Dim oWatch As Stopwatch = Stopwatch.StartNew()
+        While File.Exists(sExe) And oWatch.ElapsedMilliseconds < 5000
+            Threading.Thread.Sleep(50)
+        End While
+        Assert.False(File.Exists(sExe))
     End Sub
 
 End Class
