@@ -199,6 +199,21 @@ Public Class ToolsTests
     End Sub
 
     <Fact>
+    Public Sub SplitWithAColourPerObjectGivesEachFileOnlyItsOwnColour()
+        Dim sIn As String = Input("two.obj", "o a" & vbLf & "v 0 0 0" & vbLf & "v 10 0 0" & vbLf & "v 10 10 0" & vbLf & "f 1 2 3" & vbLf &
+                                  "o b" & vbLf & "v 0 0 5" & vbLf & "v 10 0 5" & vbLf & "v 10 10 5" & vbLf & "f 4 5 6" & vbLf)
+        RunTool("OBJ2VOBJ", sIn, OutFor(sIn), Sub(ft)
+                                                  ft.SplitOn.Checked = True
+                                                  ft.AddColOn.Checked = True
+                                              End Sub)
+        Dim aA() As String = Lines(Path.Combine(Path.GetDirectoryName(sIn), "two-a.vobj"), "Color")
+        Dim aB() As String = Lines(Path.Combine(Path.GetDirectoryName(sIn), "two-b.vobj"), "Color")
+        Assert.Single(aA)
+        Assert.Single(aB)
+        Assert.NotEqual(aA(0), aB(0))
+    End Sub
+
+    <Fact>
     Public Sub ObjMaterialsGiveFaceColourAndAlpha()
         Dim sIn As String = Input("mat.obj", "mtllib Mat.mtl" & vbLf & "v 0 0 0" & vbLf & "v 100 0 0" & vbLf & "v 100 100 0" & vbLf & "v 0 100 0" & vbLf &
                                   "usemtl red" & vbLf & "f 1 2 3" & vbLf & "usemtl blue" & vbLf & "f 1 3 4" & vbLf & "usemtl none" & vbLf & "f 2 3 4" & vbLf)
