@@ -184,6 +184,12 @@ Public Class EditorTests
                                  Assert.Equal(0, fi.GridData(2, fi.iAnimYU).Value)
                                  Menu(fi.GridAnimY, "Add New AnimY")
                                  Assert.True(fi.inpAddAnim.Visible)
+                                 ' a range with an interval of 0 is refused and the panel stays open
+                                 fi.inAnimFrom.Text = "1" : fi.inAnimTo.Text = "1" : fi.inAnimInterval.Text = "0"
+                                 fi.btnAAdd.PerformClick()
+                                 Assert.True(fi.inpAddAnim.Visible)
+                                 Assert.Equal(1, fi.GridAnimY.RowsCount)
+                                 fi.inAnimTo.Text = ""
                                  fi.inAnimFrom.Text = "0"
                                  fi.btnAAdd.PerformClick()
                                  Assert.Equal(2, fi.GridAnimY.RowsCount)
