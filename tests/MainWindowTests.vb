@@ -240,21 +240,31 @@ Public Class MainWindowTests
                    End Sub)
     End Sub
 
+    Private Shared Sub RunCommandLine(ByVal sArgs As String, Optional ByVal sLang As String = Nothing)
+        Dim psi As New ProcessStartInfo("mono")
+        psi.Arguments = """" & Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "VOBJTool.exe") & """ " & sArgs
+        psi.UseShellExecute = False
+        psi.EnvironmentVariables("MONO_IOMAP") = "all"
+        If sLang IsNot Nothing Then psi.EnvironmentVariables("LANG") = sLang
+        Using p As Process = Process.Start(psi)
+            Assert.True(p.WaitForExit(60000), "the command-line run did not end")
+        End Using
+    End Sub
+
     <Fact>
     Public Sub CommandLineRunsTheSameTransformWithoutTheWindow()
         Dim d As String = NewDir()
         File.WriteAllText(Path.Combine(d, "quad.vobj"), Quad)
-        Dim psi As New ProcessStartInfo("mono")
-        psi.Arguments = """" & Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "VOBJTool.exe") & """ ""/in1:" & Win(Path.Combine(d, "quad.vobj")) &
-            """ ""/out:" & Win(Path.Combine(d, "out.vobj")) & """ /rotx:180 /resx:2 /distx:500"
-        psi.UseShellExecute = False
-        psi.EnvironmentVariables("MONO_IOMAP") = "all"
-        Using p As Process = Process.Start(psi)
-            Assert.True(p.WaitForExit(60000), "the command-line run did not end")
-        End Using
+        RunCommandLine("""/in1:" & Win(Path.Combine(d, "quad.vobj")) & """ ""/out:" & Win(Path.Combine(d, "out.vobj")) & """ /rotx:180 /resx:2 /distx:500")
         Dim pts As List(Of Double()) = Points(Path.Combine(d, "out.vobj"))
         Assert.Equal(8, pts.Count)
         Assert.True(HasPoint(pts, 200, -100, -10), "no point (200,-100,-10)")
         Assert.True(HasPoint(pts, 700, -100, -10), "no clone point (700,-100,-10)")
+        ' a converter with a file per object, a stray last argument, under a decimal-comma culture
+        File.WriteAllText(Path.Combine(d, "two.obj"), "o a" & vbLf & "v 0.5 0 0" & vbLf & "v 100 0 0" & vbLf & "v 0 100 0" & vbLf & "f 1 2 3" & vbLf &
+                          "o b" & vbLf & "v 0 0 50" & vbLf & "v 100 0 50" & vbLf & "v 0 100 50" & vbLf & "f 4 5 6" & vbLf)
+        RunCommandLine("/converter:OBJ2VOBJ ""/in1:" & Win(Path.Combine(d, "two.obj")) & """ ""/out:" & Win(Path.Combine(d, "two.vobj")) & """ /splitout:1 x", "de_DE.UTF-8")
+        Assert.True(HasPoint(Points(Path.Combine(d, "two-a.vobj")), 0.5, 0, 0), "no point (0.5,0,0) in two-a.vobj")
+        Assert.Equal(3, Points(Path.Combine(d, "two-b.vobj")).Count)
     End Sub
 End Class

@@ -97,7 +97,8 @@ Module CommandLine
             ' The option name is the text up to and including the first colon, so a drive-letter
             ' colon stays in the value. For example, "/in1:C:\a.vobj" gives the name "/in1:" and
             ' the value "C:\a.vobj". The colon must sit at position 3 or later, so "/:" is not
-            ' taken as an option.
+            ' taken as an option. Any other argument is skipped.
+            bOptionFound = False
             If Left(ThisCmdLine, 1) = "/" And (InStr(ThisCmdLine, ":") > 2) Then
                 sTmp = Left(ThisCmdLine, InStr(ThisCmdLine, ":"))
                 bOptionFound = True
