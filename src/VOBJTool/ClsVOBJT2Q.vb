@@ -182,11 +182,11 @@ Public Class ClsVOBJT2Q
 
     Private Function invCos(ByVal X)
 
-        If X > 1 Or X < -1 Then
+        If X > 1 Then
 
         ElseIf X = 1 Then
             invCos = 0
-        ElseIf X = -1 Then
+        ElseIf X <= -1 Then
             invCos = Math.PI
         Else
             ' Arccos via atan: 2 * Atan(1) is pi/2, so X = 0 gives pi/2, which becomes 90 degrees.

@@ -191,6 +191,8 @@ Public Class VectorMath
         If X0 <> 0 Then
             ' 2 * Atan(1) is pi/2 from Math, not the PI field. Example: x = 0 returns pi/2.
             Return Math.Atan(-x / Math.Sqrt(X0)) + 2 * Math.Atan(1)
+        ElseIf x < 0 Then
+            Return PI
         Else
             Return 0
         End If
@@ -457,12 +459,13 @@ Public Class VectorMath
     End Function
     Public Function invCos(ByVal X As Double) As Double
 
-        ' Rounding can push a ratio for parallel lines slightly above 1, and that case returns 0.
-        If (X > 1 Or X < -1) Then
+        ' Rounding can push a ratio for parallel lines slightly above 1, which returns 0, or below
+        ' -1, which returns pi.
+        If (X > 1) Then
             Return 0
         ElseIf (X = 1) Then
             Return 0
-        ElseIf (X = -1) Then
+        ElseIf (X <= -1) Then
             Return PI
         Else
             Return Math.Atan((-X) / Math.Sqrt((-X) * X + 1)) + 2 * Math.Atan(1)
@@ -536,7 +539,7 @@ Public Class VectorMath
                         loSwap += 1
                     End While
 
-                    While (vec(SortField, hiSwap) > textArr(SortField))
+                    While (vec(SortField, hiSwap) < textArr(SortField))
                         hiSwap -= 1
                     End While
                 End If
@@ -557,6 +560,7 @@ Public Class VectorMath
             '21     ! \\ a: Sort the partition with the lesser values,
             '22     ! \\ b: sort the partition with the greater values.
             If loBound < hiSwap - 1 Then
+                If hiSwap + 1 < hiBound Then QuickSort(vec, hiSwap + 1, hiBound, SortField, AscDesc)
                 hiBound = hiSwap - 1
             ElseIf hiSwap + 1 < hiBound Then
                 loBound = hiSwap + 1

@@ -330,6 +330,7 @@ Public Class clsVOBJPolyReduct
 
 			' See which part of the vector we need to sort next.
 			If loBound < loSwap - 1 Then
+				If loSwap + 1 < hiBound Then QuickSort(vec, loSwap + 1, hiBound, SortField)
 				hiBound = loSwap - 1
 			ElseIf loSwap + 1 < hiBound Then 
 				loBound = loSwap + 1
