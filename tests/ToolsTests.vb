@@ -152,6 +152,10 @@ Public Class ToolsTests
         RunTool("OFF2VOBJ", sIn, OutFor(sIn))
         Assert.Equal({"0,0,0", "500,0,0", "500,500,0", "0,500,0"}, Points(OutFor(sIn)))
         Assert.Equal({"0,1,2,3 255,0,0 255"}, Faces(OutFor(sIn)))
+        ' a face colour of four fractions: red, green, blue, alpha
+        sIn = Input("rgba.off", File.ReadAllText(sIn).Replace("3 1.0 0.0 0.0", "3 1.0 0.0 0.0 0.5"))
+        RunTool("OFF2VOBJ", sIn, OutFor(sIn))
+        Assert.Equal({"0,1,2,3 255,0,0 255"}, Faces(OutFor(sIn)))
     End Sub
 
     <Fact>
@@ -172,6 +176,17 @@ Public Class ToolsTests
         Assert.Equal({"1 2 3 4"}, Lines(sOut, "f"))
         Assert.Equal({"quad.mtl"}, Lines(sOut, "mtllib"))
         Assert.Equal({"1 0 0"}, Lines(Path.Combine(sDir, "quad.mtl"), "Kd"))
+        ' six faces of three alphas: one group per material, the alpha as dissolve
+        Dim sIn As String = Input("six.vobj", "FX=Vector" & vbLf & "Name=six" & vbLf & "Color 1,255,0,0" & vbLf &
+                                  String.Concat(Enumerable.Range(0, 8).Select(Function(i) "Data " & i * 10 & "," & (i Mod 2) * 10 & ",0" & vbLf)) &
+                                  String.Concat({255, 255, 255, 128, 64, 128}.Select(Function(a, i) "Poly " & i & "," & i + 1 & "," & i + 2 & "," & i & ",1," & a & ",10" & vbLf)))
+        RunTool("VOBJ2OBJ", sIn, Path.ChangeExtension(sIn, ".obj"))
+        Assert.Equal({"mat0", "mat1", "mat2"}, Lines(Path.ChangeExtension(sIn, ".obj"), "usemtl"))
+        Assert.Equal({"1", "0.5", "0.25"}, Lines(Path.ChangeExtension(sIn, ".mtl"), "d"))
+        ' an object of points alone
+        sIn = Input("pts.vobj", "FX=Vector" & vbLf & "Name=pts" & vbLf & "Color 1,255,0,0" & vbLf & "Data 0,0,0" & vbLf & "Data 10,0,0" & vbLf)
+        RunTool("VOBJ2OBJ", sIn, Path.ChangeExtension(sIn, ".obj"))
+        Assert.Equal({"0 0 0", "10 0 0"}, Lines(Path.ChangeExtension(sIn, ".obj"), "v"))
     End Sub
 
     <Fact>

@@ -104,11 +104,11 @@ Public Class OFF2VOBJ
               Next
 
               If pt = True Then
-                ' Takes the last three tokens as the colour. A face without colour reuses the last
-                ' colour read, or 0,0,0 before any.
-                cvCol(0) = TSpl(UBound(TSpl) - 2)
-                cvCol(1) = TSpl(UBound(TSpl) - 1)
-                cvCol(2) = TSpl(UBound(TSpl))
+                ' Takes the three tokens after the indices as the colour; a fourth (alpha) is not
+                ' read. A face without colour reuses the last colour read, or 0,0,0 before any.
+                cvCol(0) = TSpl(CInt(TSpl(0)) + 1)
+                cvCol(1) = TSpl(CInt(TSpl(0)) + 2)
+                cvCol(2) = TSpl(CInt(TSpl(0)) + 3)
                 ' Scales 0–1 fractions to 0–255, e.g. 0.5 becomes 127.5, which Math.Round takes to
                 ' 128.
                 cvCol(0) = Math.Round(255 * cvCol(0), 0)

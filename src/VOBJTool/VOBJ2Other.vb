@@ -98,7 +98,7 @@ Public Class VOBJ2Other
                 Next
                 'order by color
                 'mData gets populated with object name and data
-                QuickSort(PolyList, 0, oV.PolyCount - 1, 6)
+                If oV.PolyCount > 0 Then QuickSort(PolyList, 0, oV.PolyCount - 1, 6)
                 Dim iCol As Integer = -1
 
                 For i = 0 To UBound(PolyList, 2)
@@ -122,8 +122,8 @@ Public Class VOBJ2Other
                     mMatData = mMatData & "# Exported from VOBJ Tool by Sam/XYZ" & vbCrLf
                     mMatData = mMatData & "newmtl mat" & i & vbCrLf
                     ' Example: alpha 128 gives Round(128/255, 2) = 0.5.
-                    mMatData = mMatData & "Ns " & Math.Round(CDbl(AOSDMColors(i).Alpha) / 255, 2) & vbCrLf
-                    mMatData = mMatData & "d 1.0" & vbCrLf
+                    mMatData = mMatData & "d " & Math.Round(CDbl(AOSDMColors(i).Alpha) / 255, 2) & vbCrLf
+                    mMatData = mMatData & "Ns 1.0" & vbCrLf
                     mMatData = mMatData & "illum 2" & vbCrLf
                     ' Example: R 255, G 128, B 0 gives "Kd 1 0.5 0".
                     mMatData = mMatData & "Kd " & Math.Round(CDbl(AOSDMColors(i).R) / 255, 2) & " " & Math.Round(CDbl(AOSDMColors(i).G) / 255, 2) & " " & Math.Round(CDbl(AOSDMColors(i).B) / 255, 2) & vbCrLf
@@ -302,6 +302,7 @@ Public Class VOBJ2Other
             ' boundary of the current subarray, execute this 
             ' subarray, if needed. 
             If loBound < hiSwap - 1 Then
+                If hiSwap + 1 < hiBound Then QuickSort(vec, hiSwap + 1, hiBound, SortField)
                 hiBound = hiSwap - 1
             Else
                 ' otherwise, if the high swap pointer is to the right 
