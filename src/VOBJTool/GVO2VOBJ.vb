@@ -128,7 +128,7 @@ Public Class GVO2VOBJ
                     StartAt += 2
                     Vert3 = GetNumFrom2Bytes(GetTwoBytes(MyByte, StartAt))
                     StartAt += 2
-                    ' The colour number is taken from the first vertex number.
+                    ' The fourth corner repeats the first vertex, as VOBJ writes a triangle.
                     Col1 = Vert1
 
                     ColNumIdx = 1
@@ -136,11 +136,11 @@ Public Class GVO2VOBJ
                     X = 10
 
                     ' Field order here must match the Poly line written below: vertices 1 to 3,
-                    ' colour, index, alpha, shadow.
+                    ' the fourth corner, colour number, alpha, shadow.
                     MyData(0, i - 1) = Vert1
                     MyData(1, i - 1) = Vert2
                     MyData(2, i - 1) = Vert3
-                    MyData(3, i - 1) = Col1 ' color number
+                    MyData(3, i - 1) = Col1 ' fourth corner
                     MyData(4, i - 1) = ColNumIdx
                     MyData(5, i - 1) = DefaultAlpha
                     MyData(6, i - 1) = DefaultShadow
